@@ -1,0 +1,131 @@
+Public Class ConnectForm
+    Private Sub ConnectForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Owner = MDIForm
+        ' Checking USB raises usbRB_CheckedChanged, so the dialog opens in USB mode with the COM
+        ' port list already filled.
+        usbRB.Checked = True
+    End Sub
+
+    Private Sub usbRB_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles usbRB.CheckedChanged
+        Me.Label1.Text = "USB Portname:"
+        Me.ComboBox1.Visible = True
+        Me.TextBox1.Visible = False
+        Me.ComboBox1.Text = "COM1"
+        RefreshCOM()
+    End Sub
+    Sub RefreshCOM()
+        Dim str As String
+        Dim str_array() As String
+        str_array = System.IO.Ports.SerialPort.GetPortNames()
+        ComboBox1.Items.Clear()
+        For Each str In str_array
+            ComboBox1.Items.Add(str)
+        Next
+            ' A blank entry and a "Refresh" entry follow the port names; choosing "Refresh"
+            ' rescans the ports.
+            Me.ComboBox1.Text = "COM1"
+            ComboBox1.Items.Add("")
+            ComboBox1.Items.Add("Refresh")
+    End Sub
+    Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
+
+    End Sub
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
+        If Me.ComboBox1.Text = "Refresh" Then
+            RefreshCOM()
+        End If
+    End Sub
+    Private Sub gpibRB_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gpibRB.CheckedChanged
+        ' The list is cleared first so COM port entries do not remain among the GPIB addresses 1
+        ' to 30.
+        Me.ComboBox1.Items.Clear()
+        Me.Label1.Text = "GPIB Address :"
+        Me.ComboBox1.Visible = True
+        Me.TextBox1.Visible = False
+        For i As Integer = 1 To 30
+            Me.ComboBox1.Items.Add(i)
+        Next
+        ComboBox1.Text = "16"
+    End Sub
+    Private Sub lanRB_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lanRB.CheckedChanged
+        Me.Label1.Text = "LAN Address :"
+        Me.ComboBox1.Visible = False
+        Me.TextBox1.Visible = True
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Me.Close()
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Try
+            ' The three timers are stopped before PPH is replaced and are not re-enabled here,
+            ' whether the connection succeeds or fails.
+            MDIForm.Timer1.Enabled = False
+            MDIForm.Timer2.Enabled = False
+            MDIForm.Timer3.Enabled = False
+            TimeOutS = 3000
+            If Me.usbRB.Checked Then
+                PPH = New PPHCOM
+                PPH.PortName = ComboBox1.Text
+            ElseIf Me.gpibRB.Checked Then
+                PPHGPIBDescript = Me.ComboBox1.Text
+                PPH = New PPHGPIB
+                PPH.PortName = PPHGPIBDescript
+            ElseIf Me.lanRB.Checked Then
+                PPHLANIPAddress = Me.TextBox1.Text
+                PPH = New PPHLAN
+                PPH.PortName = PPHLANIPAddress
+            End If
+            PPH.disconnect()
+
+            If PPH.Connect Then
+                Able()
+                IsSendOK = True
+                ' Closing the form does not leave this handler, so the title and status below are
+                ' still set.
+                Me.Close()
+                MDIForm.Text = "PPH-1530(" & PPH.PortName & ")"
+                MDIForm.ToolStripStatusLabel.Text = "Connect Successful !"
+            Else
+                MsgBox("Connection Failed !", , "Connect")
+            End If
+
+        Catch ex As Exception
+            ' Errors from creating or connecting PPH are shown with their full text.
+            MsgBox(ex.ToString)
+        End Try
+        
+    End Sub
+    ''' <summary>
+    ''' Enables the main window controls; this is called only after Connect succeeds.
+    ''' </summary>
+    Public Sub Able()
+        With MDIForm
+            .ButtonView.Enabled = True
+            .ButtonStopprogram.Enabled = True
+            .ButtonOutput.Enabled = True
+            .NumVolt.Enabled = True
+            .NumCurr.Enabled = True
+            .cobRang.Enabled = True
+            .cobType.Enabled = True
+            .GroupBoxVandI.Enabled = True
+            .SaveVANDIToolStripMenuItem.Enabled = True
+        End With
+    End Sub
+    Public Sub ReadPPH()
+        With MDIForm
+            .ReadVoltage()
+            .ReadCurrent()
+            .ReadOUTP()
+            .ReadCurrRang()
+            .ReadCurrType()
+            .ReadVI()
+
+            'read ms 
+            .LabelSourceDVM.ForeColor = Color.Gray
+            .ReadNrc()
+            .ReadNrv()
+        End With
+    End Sub
+End Class

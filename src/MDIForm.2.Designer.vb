@@ -1,0 +1,55 @@
+Partial Class MDIForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ContentsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents ToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusStrip As System.Windows.Forms.StatusStrip
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents ConnectMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents NumCurr As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumVolt As System.Windows.Forms.NumericUpDown
+    Friend WithEvents LabelCurr As System.Windows.Forms.Label
+    Friend WithEvents LabelVolt As System.Windows.Forms.Label
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents LabelSourceCurr As System.Windows.Forms.Label
+    Friend WithEvents LabelSourceVolt As System.Windows.Forms.Label
+    Friend WithEvents GroupBoxViewVI As System.Windows.Forms.GroupBox
+    Friend WithEvents ButtonProgram As System.Windows.Forms.Button
+    Friend WithEvents ButtonSource As System.Windows.Forms.Button
+    Friend WithEvents ButtonOutput As System.Windows.Forms.Button
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBoxViewDVM As System.Windows.Forms.GroupBox
+    Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
+    Friend WithEvents cobType As System.Windows.Forms.ComboBox
+    Friend WithEvents cobRang As System.Windows.Forms.ComboBox
+    Friend WithEvents LabelType As System.Windows.Forms.Label
+    Friend WithEvents LabelRang As System.Windows.Forms.Label
+    Friend WithEvents GroupBoxPulse As System.Windows.Forms.GroupBox
+    Friend WithEvents LabelPulseLevel As System.Windows.Forms.Label
+    Friend WithEvents NumPulseLevel As System.Windows.Forms.NumericUpDown
+    Friend WithEvents LabelPulseDelay As System.Windows.Forms.Label
+    Friend WithEvents NumPulseDelay As System.Windows.Forms.NumericUpDown
+    Friend WithEvents LabelPulseintTime As System.Windows.Forms.Label
+    Friend WithEvents NumPulseintTime As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cobPulseMode As System.Windows.Forms.ComboBox
+    Friend WithEvents LabelPulseMode As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDown6 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents LabLimitCurr As System.Windows.Forms.Label
+    Friend WithEvents ButtonSaveAs As System.Windows.Forms.Button
+    Friend WithEvents ButtonLoad As System.Windows.Forms.Button
+    Friend WithEvents ButtonView As System.Windows.Forms.Button
+    Friend WithEvents numStep As System.Windows.Forms.NumericUpDown
+    Friend WithEvents LabStep As System.Windows.Forms.Label
+    Friend WithEvents ButtonStopprogram As System.Windows.Forms.Button
+    Friend WithEvents ButtonSendprogram As System.Windows.Forms.Button
+    Friend WithEvents Pic1 As System.Windows.Forms.PictureBox
+    Friend WithEvents ProDataGridView As System.Windows.Forms.DataGridView
+End Class

@@ -1,0 +1,56 @@
+Partial Class MDIForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents LabelSourceDVM As System.Windows.Forms.Label
+    Friend WithEvents ViewVToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VoltageToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CurrentToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ButtonDataload As System.Windows.Forms.Button
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupBoxPicture As System.Windows.Forms.GroupBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents ToolStripButton4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupBoxVandI As System.Windows.Forms.GroupBox
+    Friend WithEvents numOVP As System.Windows.Forms.NumericUpDown
+    Friend WithEvents CheckBoxOVP As System.Windows.Forms.CheckBox
+    Friend WithEvents cobLimMode As System.Windows.Forms.ComboBox
+    Friend WithEvents cobRecallSetup As System.Windows.Forms.ComboBox
+    Friend WithEvents LabelRecallSetup As System.Windows.Forms.Label
+    Friend WithEvents LabelOVP As System.Windows.Forms.Label
+    Friend WithEvents cobRelaycon As System.Windows.Forms.ComboBox
+    Friend WithEvents cobPowOnSetup As System.Windows.Forms.ComboBox
+    Friend WithEvents LabelRelayCon As System.Windows.Forms.Label
+    Friend WithEvents LabelLimMode As System.Windows.Forms.Label
+    Friend WithEvents LabelPowOnsetup As System.Windows.Forms.Label
+    Friend WithEvents NumintRate As System.Windows.Forms.NumericUpDown
+    Friend WithEvents LabelintRate As System.Windows.Forms.Label
+    Friend WithEvents cobTimediv As System.Windows.Forms.ComboBox
+    Friend WithEvents HScrollBar1 As System.Windows.Forms.HScrollBar
+    Friend WithEvents VScrollBar1 As System.Windows.Forms.VScrollBar
+    Friend WithEvents cobCurrdiv As System.Windows.Forms.ComboBox
+    Friend WithEvents ButtonReload As System.Windows.Forms.Button
+    Friend WithEvents cobProgramVolt As System.Windows.Forms.ComboBox
+    Friend WithEvents LabelPulseAver As System.Windows.Forms.Label
+    Friend WithEvents NumPulseAver As System.Windows.Forms.NumericUpDown
+    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
+    Friend WithEvents Timer3 As System.Windows.Forms.Timer
+    Friend WithEvents Setup As System.Windows.Forms.DataGridViewButtonColumn
+    Friend WithEvents Time As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents V As System.Windows.Forms.DataGridViewTextBoxColumn
+    Public WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents SaveVANDIToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ActionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RealTimeCurrentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PulseCurrentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents ButData As System.Windows.Forms.Button
+    Friend WithEvents ButSetting As System.Windows.Forms.Button
+    Friend WithEvents ButStop As System.Windows.Forms.Button
+End Class
