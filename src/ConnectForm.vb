@@ -81,6 +81,7 @@ Public Class ConnectForm
 
             If PPH.Connect Then
                 Able()
+                ReadPPH()
                 IsSendOK = True
                 ' Closing the form does not leave this handler, so the title and status below are
                 ' still set.

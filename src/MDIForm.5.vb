@@ -10,6 +10,32 @@ Partial Public Class MDIForm
     Private RealtimeStart As Boolean '定义一个标识变量用于指示实时电流测量是否开始
     Private Maxvalue As Single
     Private Minvalue As Single
+    Private pic As Graphics '脉冲电流波形的画布
+    Private MypenVC As New Pen(Color.Red, 1)
+    Private PoX As Integer, PoY As Integer
+    '缩放与滚动
+    Private Szoom As Single
+    Private C6 As Single = 16.7
+    Private Nzoom As Integer = 5000
+    Private Zoomin As Single = 0.1
+    Private Tms As String = "ms"
+    Private Hvalue As Integer
+    Private Vvalue As Single
+    Private V6 As Single = 1000
+    Private NumVC As Integer = 72
+    '程序功能
+    Private DataAll As Single(,)
+    Private DataError As Boolean
+    Private st As Integer = 10
+    Private Sum As Single
+    Private DrawStep As Integer
+    Private Tim() As Single
+    Private D() As Single
+    Private LastData As Boolean
+    Private DataOK As Boolean
+    Private AckOK As String = ""
+    Private TimerOK As Boolean
+    Private LintT As Integer
     Private Declare Function QueryPerformanceCounter Lib "kernel32" (ByRef lpPerformanceCount As Long) As Long '获取时钟周期数
     Private Declare Function QueryPerformanceFrequency Lib "kernel32" (ByRef lpFrequency As Long) As Long '获取时钟频率
 

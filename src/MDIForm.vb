@@ -95,7 +95,7 @@ Partial Public Class MDIForm
     Private Sub Panel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
 
     End Sub
-    Private Sub MDIForm_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub MDIForm_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Cleanup runs only when IsSendOK is set. Timers stop before the disconnect so no tick
         ' runs while the connection closes. Exceptions are swallowed so a failed disconnect does
@@ -118,7 +118,7 @@ Partial Public Class MDIForm
 
     End Sub
 
-    Private Sub MDImain_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MDImain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim i As Integer
         ' All four timers start disabled, so no polling begins until something enables them.

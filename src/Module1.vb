@@ -19,7 +19,7 @@ Module Module1
     ''' <summary>
     ''' 5000 values, indices 0 to 4999.
     ''' </summary>
-    Public Pbuff(4999) As Single
+    Public PD(4999) As Single
     Public TimeOutS As Integer = 3000
     Public Declare Function timeGetTime Lib "winmm.dll" () As Long
 
@@ -53,6 +53,27 @@ Module Module1
     ''' True once a run ends or is stopped; only then does DrawZoomPix draw the trace.
     ''' </summary>
     Public ZoomOK As Boolean = False
+
+    ''' <summary>
+    ''' Writes the list's column titles and rows to a CSV file chosen by the user; with no rows it
+    ''' says so and writes nothing.
+    ''' </summary>
+    Public Sub SaveList(ByVal List As ListView)
+        Dim Sfd As New SaveFileDialog
+        If List.Items.Count = 0 Then
+            MsgBox("No data to save !")
+            Exit Sub
+        End If
+        Sfd.Filter = "CSV File (*.csv)|*.csv"
+        If Sfd.ShowDialog(List.FindForm) <> DialogResult.OK Then Exit Sub
+        Using Fileinfo As New System.IO.StreamWriter(Sfd.FileName, False)
+            Fileinfo.WriteLine(String.Join(",", (From Column As ColumnHeader In List.Columns Select Column.Text).ToArray))
+            For Each Item As ListViewItem In List.Items
+                Fileinfo.WriteLine(String.Join(",", (From SubItem As ListViewItem.ListViewSubItem In Item.SubItems Select SubItem.Text).ToArray))
+            Next
+        End Using
+        MsgBox("The Data is saved to " & Sfd.FileName & ".")
+    End Sub
 End Module
 
 Namespace My.Resources

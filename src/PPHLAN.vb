@@ -181,6 +181,31 @@ Public Class PPHLAN
     End Function
 
     ''' <summary>
+    ''' Sends Command and receives until EOFChar has come, so a long reply such as read:arr? arrives
+    ''' whole; the reply keeps its EOFChar. Delay_mS and TimeOut_S do not affect this path: a receive
+    ''' waits up to ReceiveTimeout, and errors are recorded and rethrown.
+    ''' </summary>
+    Public Function Send_Query(ByVal Command As String, ByRef inString As String, Optional ByVal Delay_mS As Long = 100, Optional ByVal EOFChar As Char = vbLf, Optional ByVal TimeOut_S As Integer = 1) As Boolean
+        Dim tRecv(0 To 102400) As Byte
+        Dim temp As Integer
+        Dim BuffStr As New StringBuilder
+
+        Try
+            If Not Me.SendCMD(Command) Then Return False
+            Do
+                temp = Sclient.Receive(tRecv)
+                If temp = 0 Then Throw New System.Exception("Connection closed")
+                BuffStr.Append(System.Text.Encoding.ASCII.GetString(tRecv, 0, temp))
+            Loop Until InStr(BuffStr.ToString(BuffStr.Length - temp, temp), EOFChar, CompareMethod.Binary) > 0
+        Catch ex As System.Exception
+            ErrMessage.Message = ErrMessage.Message & ex.Message
+            Throw ex
+        End Try
+        inString = BuffStr.ToString
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Throws when the socket is not open. The query's Boolean result is ignored.
     ''' </summary>
     Public Function GetIDN() As String

@@ -1,0 +1,131 @@
+' Runs the program as it starts (its own Main, on a UI thread of its own) beside the supply's
+' stand-in and the serial wire, and lets each test act on the UI thread. Modal dialogs that an
+' action opens are handed to the test's handler; a message box is recorded and closed.
+Imports System.Reflection
+Imports System.Threading
+
+<CollectionDefinition("Program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of ProgramFixture)
+End Class
+
+Public Class ProgramFixture
+    Implements IDisposable
+
+    Public Const SerialLink As String = "/tmp/ttyPPHtest"
+    Public ReadOnly Device As New Supply.Supply(10, 50)
+    Private ReadOnly Server As New Supply.Server(Device, 1026)
+    Private ReadOnly Wire As Process
+    Private ReadOnly UiThread As Thread
+    Public MainForm As Form
+
+    Public Sub New()
+        Wire = Process.Start(New ProcessStartInfo("socat", "PTY,link=" & SerialLink & ",raw,echo=0 TCP:127.0.0.1:1026") With {.UseShellExecute = False})
+        UiThread = New Thread(Sub() PPH1503.My.MyApplication.Main(New String() {}))
+        UiThread.SetApartmentState(ApartmentState.STA)
+        UiThread.Start()
+        Dim Until As DateTime = DateTime.Now.AddSeconds(30)
+        Do While MainForm Is Nothing Or Not IO.File.Exists(SerialLink)
+            If DateTime.Now > Until Then Throw New TimeoutException("the main window did not open")
+            Thread.Sleep(100)
+            MainForm = Application.OpenForms("MDIForm")
+            If MainForm IsNot Nothing AndAlso Not MainForm.IsHandleCreated Then MainForm = Nothing
+        Loop
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        MainForm.Invoke(New Action(AddressOf MainForm.Close))
+        UiThread.Join(10000)
+        Wire.Kill()
+        Server.Stop()
+    End Sub
+End Class
+
+''' <summary>
+''' Base of the tests: Ui runs code on the program's UI thread and answers the dialogs it opens.
+''' </summary>
+<Collection("Program")>
+Public MustInherit Class ProgramTest
+    Protected ReadOnly App As ProgramFixture
+    ''' <summary>Texts of the message boxes closed during the last Ui call.</summary>
+    Protected ReadOnly Messages As New List(Of String)
+
+    Protected Sub New(ByVal App As ProgramFixture)
+        Me.App = App
+    End Sub
+
+    Protected ReadOnly Property Main As PPH1503.MDIForm
+        Get
+            Return PPH1503.My.MyProject.Forms.MDIForm
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Runs Action on the UI thread and waits for it; each dialog it opens goes to OnDialog (on the
+    ''' UI thread too), and a message box that OnDialog leaves open is recorded and closed.
+    ''' </summary>
+    Protected Sub Ui(ByVal Action As Action, Optional ByVal OnDialog As Action(Of Form) = Nothing, Optional ByVal Seconds As Integer = 60)
+        Dim Failure As Exception = Nothing
+        Dim Handled As New HashSet(Of Form)
+        Messages.Clear()
+        Dim Done As IAsyncResult = App.MainForm.BeginInvoke(New Action(Sub()
+                                                                           Try
+                                                                               Action()
+                                                                           Catch ex As Exception
+                                                                               Failure = ex
+                                                                           End Try
+                                                                       End Sub))
+        Dim Until As DateTime = DateTime.Now.AddSeconds(Seconds)
+        Do Until Done.IsCompleted
+            If DateTime.Now > Until Then Throw New TimeoutException("the UI did not finish: " & String.Join(" | ", Messages))
+            Thread.Sleep(50)
+            App.MainForm.Invoke(New Action(Sub()
+                                               For Each Dialog As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                                   If Dialog Is App.MainForm OrElse Not Dialog.Visible OrElse Not Handled.Add(Dialog) Then Continue For
+                                                   If Dialog.GetType.Name = "MessageBoxForm" Then
+                                                       Messages.Add(CStr(Dialog.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialog)))
+                                                       Dialog.Close()
+                                                   ElseIf OnDialog IsNot Nothing Then
+                                                       OnDialog(Dialog)
+                                                   End If
+                                               Next
+                                           End Sub))
+        Loop
+        App.MainForm.EndInvoke(Done)
+        If Failure IsNot Nothing Then Throw New Exception("on the UI thread", Failure)
+    End Sub
+
+    ''' <summary>Lets the program run on its own for a while (timers, polling).</summary>
+    Protected Shared Sub Pause(ByVal Milliseconds As Integer)
+        Thread.Sleep(Milliseconds)
+    End Sub
+
+    ''' <summary>A private field of the main window.</summary>
+    Protected Function Field(ByVal Name As String) As Object
+        Return GetType(PPH1503.MDIForm).GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Main)
+    End Function
+
+    ''' <summary>
+    ''' Connects the way a user does: Connect, the kind, the address, OK.
+    ''' </summary>
+    Protected Sub Connect(ByVal Kind As String, ByVal Address As String)
+        Ui(Sub() Main.ConnectMenu.PerformClick(),
+           Sub(Dialog)
+               Dim C As PPH1503.ConnectForm = PPH1503.My.MyProject.Forms.ConnectForm
+               Select Case Kind
+                   Case "LAN" : C.lanRB.Checked = True : C.TextBox1.Text = Address
+                   Case "USB" : C.usbRB.Checked = True : C.ComboBox1.Text = Address
+                   Case "GPIB" : C.gpibRB.Checked = True : C.ComboBox1.Text = Address
+               End Select
+               C.Button1.PerformClick()
+           End Sub)
+    End Sub
+
+    ''' <summary>Answers a file dialog with a path, as typing it and pressing Save or Open does.</summary>
+    Protected Shared Sub AnswerFile(ByVal Dialog As Form, ByVal Path As String)
+        Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim Owner As Object = GetType(CommonDialog).GetNestedType("DialogForm", Flags Or BindingFlags.NonPublic).GetField("owner", Flags).GetValue(Dialog)
+        CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Owner), ComboBox).Text = Path
+        CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Owner), Button).PerformClick()
+    End Sub
+End Class
