@@ -6,6 +6,9 @@ set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build src/PPH1503.vbproj -nologo -v q
 dotnet build stubs/Supply/Supply.vbproj -nologo -v q
+# Mono's config with stubs/pty.config, so a serial port opens on the serial wire's pty.
+export MONO_CONFIG=/tmp/pph1503-mono.config
+sed 's#</configuration>##' /etc/mono/config | cat - stubs/pty.config > "$MONO_CONFIG"
 mono stubs/Supply/bin/Debug/net48/Supply.exe "$@" &
 supply=$!
 trap 'kill $supply ${wire:-} 2>/dev/null' EXIT

@@ -18,6 +18,8 @@ Public Class ProgramFixture
     Private ReadOnly Wire As Process
     Private ReadOnly UiThread As Thread
     Public MainForm As Form
+    ''' <summary>What the window showed once the program had started, before any test acted.</summary>
+    Public Started As String
 
     Public Sub New()
         Wire = Process.Start(New ProcessStartInfo("socat", "PTY,link=" & SerialLink & ",raw,echo=0 TCP:127.0.0.1:1026") With {.UseShellExecute = False})
@@ -31,6 +33,16 @@ Public Class ProgramFixture
             MainForm = Application.OpenForms("MDIForm")
             If MainForm IsNot Nothing AndAlso Not MainForm.IsHandleCreated Then MainForm = Nothing
         Loop
+        Dim F As PPH1503.MDIForm = CType(MainForm, PPH1503.MDIForm)
+        ' MDImain_Load sets ch last; the window is as the program started it once ch is True.
+        Do Until CBool(MainForm.Invoke(New Func(Of Object)(Function() GetType(PPH1503.MDIForm).GetField("ch", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F))))
+            Thread.Sleep(100)
+        Loop
+        Started = CStr(MainForm.Invoke(New Func(Of String)(Function() String.Join("; ", {
+            "rows " & String.Join(",", F.ProDataGridView.Rows.Cast(Of DataGridViewRow).Select(Function(R) R.Cells(0).Value)),
+            "status " & F.ToolStripStatusLabel.Text,
+            "source shown " & (Not F.ButtonSource.Enabled And Not F.Panel1.Visible And F.GroupBoxPicture.Visible),
+            "drives disabled " & Not (F.ButtonOutput.Enabled Or F.NumVolt.Enabled Or F.NumCurr.Enabled Or F.cobType.Enabled)}))))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -86,7 +98,15 @@ Public MustInherit Class ProgramTest
                                                        Messages.Add(CStr(Dialog.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialog)))
                                                        Dialog.Close()
                                                    ElseIf OnDialog IsNot Nothing Then
-                                                       OnDialog(Dialog)
+                                                       ' Posted, so a message box it opens finds this loop free to close it.
+                                                       Dialog.BeginInvoke(New Action(Sub()
+                                                                                         Try
+                                                                                             OnDialog(Dialog)
+                                                                                         Catch ex As Exception
+                                                                                             Failure = ex
+                                                                                             Dialog.Close()
+                                                                                         End Try
+                                                                                     End Sub))
                                                    End If
                                                Next
                                            End Sub))
@@ -108,16 +128,18 @@ Public MustInherit Class ProgramTest
     ''' <summary>
     ''' Connects the way a user does: Connect, the kind, the address, OK.
     ''' </summary>
-    Protected Sub Connect(ByVal Kind As String, ByVal Address As String)
+    Protected Sub Connect(ByVal Kind As String, ByVal ParamArray Addresses() As String)
         Ui(Sub() Main.ConnectMenu.PerformClick(),
            Sub(Dialog)
                Dim C As PPH1503.ConnectForm = PPH1503.My.MyProject.Forms.ConnectForm
-               Select Case Kind
-                   Case "LAN" : C.lanRB.Checked = True : C.TextBox1.Text = Address
-                   Case "USB" : C.usbRB.Checked = True : C.ComboBox1.Text = Address
-                   Case "GPIB" : C.gpibRB.Checked = True : C.ComboBox1.Text = Address
-               End Select
-               C.Button1.PerformClick()
+               For Each Address As String In Addresses
+                   Select Case Kind
+                       Case "LAN" : C.lanRB.Checked = True : C.TextBox1.Text = Address
+                       Case "USB" : C.usbRB.Checked = True : C.ComboBox1.Text = Address
+                       Case "GPIB" : C.gpibRB.Checked = True : C.ComboBox1.Text = Address
+                   End Select
+                   C.Button1.PerformClick()
+               Next
            End Sub)
     End Sub
 

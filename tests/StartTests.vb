@@ -7,14 +7,6 @@ Public Class StartTests
 
     <Fact>
     Public Sub Start_OpensSourceMeasurementWithItsGridAndControlsDisabled()
-        Ui(Sub()
-               Assert.Equal(Enumerable.Range(0, 10), Main.ProDataGridView.Rows.Cast(Of DataGridViewRow).Select(Function(R) CInt(R.Cells(0).Value)))
-               Assert.False(Main.ButtonSource.Enabled)
-               Assert.False(Main.Panel1.Visible)
-               Assert.True(Main.GroupBoxPicture.Visible)
-               Assert.False(Main.ButtonOutput.Enabled)
-               Assert.False(Main.NumVolt.Enabled)
-               Assert.False(Main.NumCurr.Enabled)
-           End Sub)
+        Assert.Equal("rows 0,1,2,3,4,5,6,7,8,9; status OK; source shown True; drives disabled True", App.Started)
     End Sub
 End Class

@@ -30,8 +30,16 @@ Public Class Server
     Private ReadOnly Listener As TcpListener
 
     Public Sub New(ByVal Device As Supply, ByVal Port As Integer)
+        ' A restart finds the port free though closed links of the last run still linger; under
+        ' Mono that also lets a second listener share the port, so one that answers is refused.
+        Using Probe As New TcpClient
+            Try
+                Probe.Connect(IPAddress.Loopback, Port)
+            Catch ex As SocketException
+            End Try
+            If Probe.Connected Then Throw New InvalidOperationException("Port " & Port & " is in use")
+        End Using
         Listener = New TcpListener(IPAddress.Loopback, Port)
-        ' A restart finds the port free though closed links of the last run still linger.
         Listener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
         Listener.Start()
         Dim Accepting As New Thread(Sub()
