@@ -197,6 +197,7 @@ Partial Public Class MDIForm
             Nzoom = TC * 300
             Zoomin = 500 / Nzoom
             HScrollBar1.Maximum = Fix(5000 / Nzoom) + 9
+            Tms = "ms"
         Else
             ' Any unit other than us or ms shows all 5000 samples at 0.1 px each, on a single
             ' page.

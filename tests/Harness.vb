@@ -143,6 +143,54 @@ Public MustInherit Class ProgramTest
            End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The supply reset and connected over LAN, the window back on Source Measurement.
+    ''' </summary>
+    Protected Sub Fresh()
+        App.Device.Answer("*rcl 0")
+        Ui(Sub()
+               If Main.Panel1.Visible Then Main.ButtonSource.PerformClick()
+               If Main.Panel3.Visible Then Main.PulseCurrentToolStripMenuItem.PerformClick()
+           End Sub)
+        Connect("LAN", "127.0.0.1")
+        Settle()
+        SyncLock App.Device
+            App.Device.Received.Clear()
+        End SyncLock
+    End Sub
+
+    ''' <summary>The lines the supply has received, once the last one sent has come.</summary>
+    Protected Function Received() As String()
+        Settle()
+        SyncLock App.Device
+            Return App.Device.Received.ToArray
+        End SyncLock
+    End Function
+
+    ''' <summary>A setting of the supply, once the last line sent has come.</summary>
+    Protected Function Setting(ByVal Key As String) As String
+        Settle()
+        Return App.Device.Setting(Key)
+    End Function
+
+    ''' <summary>Waits until no more lines come in: commands have no reply to wait for.</summary>
+    Private Sub Settle()
+        Dim Count As Integer = -1
+        Do
+            Dim Last As Integer = Count
+            SyncLock App.Device
+                Count = App.Device.Received.Count
+            End SyncLock
+            If Count = Last Then Exit Sub
+            Thread.Sleep(150)
+        Loop
+    End Sub
+
+    ''' <summary>Raises a handler of the main window that only a mouse or a scroll bar raises.</summary>
+    Protected Sub Raise(ByVal Handler As String, ByVal Args As EventArgs)
+        GetType(PPH1503.MDIForm).GetMethod(Handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, New Object() {Main, Args})
+    End Sub
+
     ''' <summary>Answers a file dialog with a path, as typing it and pressing Save or Open does.</summary>
     Protected Shared Sub AnswerFile(ByVal Dialog As Form, ByVal Path As String)
         Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance

@@ -1,6 +1,7 @@
 ' Stand-in for NI-VISA's NationalInstruments.VisaNS, which cannot be had here. It holds only the
 ' members PPHCOM calls: a message-based session on the serial port named in Open, 115200 8N1,
-' done with System.IO.Ports. Reads end at LF (kept in the reply) or after Timeout ms.
+' done with System.IO.Ports. Reads end at LF (kept in the reply) or after Timeout ms; they look for
+' what has come, since Mono's serial reads do not wait on the serial wire (stubs/pty.config).
 Imports System.IO.Ports
 
 Namespace NationalInstruments.VisaNS
@@ -26,23 +27,13 @@ Namespace NationalInstruments.VisaNS
         Public Sub New(ByVal PortName As String)
             Port = New SerialPort(PortName, 115200, Parity.None, 8, StopBits.One)
             Port.Handshake = Handshake.None
-            Port.NewLine = vbLf
             Port.Open()
-            Timeout = 2000
         End Sub
 
         ''' <summary>
-        ''' Milliseconds a read or write may take.
+        ''' Milliseconds a read may wait.
         ''' </summary>
-        Public Property Timeout() As Integer
-            Get
-                Return Port.ReadTimeout
-            End Get
-            Set(ByVal value As Integer)
-                Port.ReadTimeout = value
-                Port.WriteTimeout = value
-            End Set
-        End Property
+        Public Property Timeout() As Integer = 2000
 
         Public Sub Write(ByVal data As String)
             Port.Write(data)
@@ -52,7 +43,18 @@ Namespace NationalInstruments.VisaNS
         ''' Reads up to and with the LF; throws TimeoutException when none comes in time.
         ''' </summary>
         Public Function ReadString() As String
-            Return Port.ReadTo(vbLf) & vbLf
+            Dim Reply As String = ""
+            Dim Deadline As DateTime = DateTime.Now.AddMilliseconds(Timeout)
+            Do Until Reply.EndsWith(vbLf)
+                If Port.BytesToRead > 0 Then
+                    Reply &= Port.ReadExisting()
+                ElseIf DateTime.Now > Deadline Then
+                    Throw New TimeoutException("VISA: no reply within " & Timeout & " ms")
+                Else
+                    System.Threading.Thread.Sleep(1)
+                End If
+            Loop
+            Return Reply
         End Function
 
         Public Function ReadByteArray() As Byte()

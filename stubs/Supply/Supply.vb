@@ -103,7 +103,7 @@ Public Class Supply
     Public Const PulseWidth As Double = 0.000577
 
     Public ReadOnly Load As Double
-    Public ReadOnly Lfr As Integer
+    Public Lfr As Integer
     ''' <summary>Every line received, in order.</summary>
     Public ReadOnly Received As New List(Of String)
     ''' <summary>Connections that have closed.</summary>
