@@ -16,33 +16,56 @@ Public Class ProgramFixture
     Public ReadOnly Device As New Supply.Supply(10, 50)
     Private ReadOnly Server As New Supply.Server(Device, 1026)
     Private ReadOnly Wire As Process
-    Private ReadOnly UiThread As Thread
+    Private UiThread As Thread
     Public MainForm As Form
     ''' <summary>What the window showed once the program had started, before any test acted.</summary>
     Public Started As String
 
     Public Sub New()
         Wire = Process.Start(New ProcessStartInfo("socat", "PTY,link=" & SerialLink & ",raw,echo=0 TCP:127.0.0.1:1026") With {.UseShellExecute = False})
-        UiThread = New Thread(Sub() PPH1503.My.MyApplication.Main(New String() {}))
-        UiThread.SetApartmentState(ApartmentState.STA)
-        UiThread.Start()
-        Dim Until As DateTime = DateTime.Now.AddSeconds(30)
-        Do While MainForm Is Nothing Or Not IO.File.Exists(SerialLink)
-            If DateTime.Now > Until Then Throw New TimeoutException("the main window did not open")
-            Thread.Sleep(100)
-            MainForm = Application.OpenForms("MDIForm")
-            If MainForm IsNot Nothing AndAlso Not MainForm.IsHandleCreated Then MainForm = Nothing
-        Loop
+        Start()
         Dim F As PPH1503.MDIForm = CType(MainForm, PPH1503.MDIForm)
-        ' MDImain_Load sets ch last; the window is as the program started it once ch is True.
-        Do Until CBool(MainForm.Invoke(New Func(Of Object)(Function() GetType(PPH1503.MDIForm).GetField("ch", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F))))
-            Thread.Sleep(100)
-        Loop
         Started = CStr(MainForm.Invoke(New Func(Of String)(Function() String.Join("; ", {
             "rows " & String.Join(",", F.ProDataGridView.Rows.Cast(Of DataGridViewRow).Select(Function(R) R.Cells(0).Value)),
             "status " & F.ToolStripStatusLabel.Text,
             "source shown " & (Not F.ButtonSource.Enabled And Not F.Panel1.Visible And F.GroupBoxPicture.Visible),
             "drives disabled " & Not (F.ButtonOutput.Enabled Or F.NumVolt.Enabled Or F.NumCurr.Enabled Or F.cobType.Enabled)}))))
+    End Sub
+
+    ''' <summary>Runs the program's Main on a UI thread of its own and waits for its Load to end.</summary>
+    Private Sub Start()
+        Dim Failure As Exception = Nothing
+        UiThread = New Thread(Sub()
+                                  Try
+                                      PPH1503.My.MyApplication.Main(New String() {})
+                                  Catch ex As Exception
+                                      Failure = ex
+                                  End Try
+                              End Sub)
+        UiThread.SetApartmentState(ApartmentState.STA)
+        UiThread.Start()
+        Dim Until As DateTime = DateTime.Now.AddSeconds(30)
+        MainForm = Nothing
+        Do While MainForm Is Nothing Or Not IO.File.Exists(SerialLink)
+            If DateTime.Now > Until Or Failure IsNot Nothing Then Throw New TimeoutException("the main window did not open", Failure)
+            Thread.Sleep(100)
+            MainForm = Application.OpenForms("MDIForm")
+            If MainForm IsNot Nothing AndAlso Not MainForm.IsHandleCreated Then MainForm = Nothing
+        Loop
+        ' MDImain_Load sets ch last; the window is as the program started it once ch is True.
+        Do Until CBool(MainForm.Invoke(New Func(Of Object)(Function() GetType(PPH1503.MDIForm).GetField("ch", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(MainForm))))
+            Thread.Sleep(100)
+        Loop
+    End Sub
+
+    ''' <summary>Runs Action on the UI thread, waits for the program to end, and starts it again.</summary>
+    Public Sub EndAndRestart(ByVal Action As Action)
+        MainForm.BeginInvoke(Action)
+        If Not UiThread.Join(20000) Then Throw New TimeoutException("the program did not end")
+        ' A new process starts with Module1 as declared.
+        PPH1503.Module1.PPH = Nothing
+        PPH1503.Module1.IsSendOK = False
+        Start()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
