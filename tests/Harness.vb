@@ -1,8 +1,6 @@
 ' Runs the program as it starts (its own Main, on a UI thread of its own) beside the supply's
 ' stand-in and the serial wire, and lets each test act on the UI thread. Modal dialogs that an
 ' action opens are handed to the test's handler; a message box is recorded and closed.
-Imports System.Reflection
-Imports System.Threading
 
 <CollectionDefinition("Program")>
 Public Class ProgramCollection

@@ -1,5 +1,3 @@
-Imports System.IO
-
 Public Class ProgramFunctionTests
     Inherits ProgramTest
 

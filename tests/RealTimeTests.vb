@@ -1,6 +1,3 @@
-Imports System.IO
-Imports PPH1503.Module1
-
 Public Class RealTimeTests
     Inherits ProgramTest
 
@@ -61,7 +58,7 @@ Public Class RealTimeTests
     Public Sub RealTime_StopEndsARunEarlyAndPulseCurrentReturns()
         Settings(100, 30, 600, 0)
         Ui(Sub()
-               Dim Later As New Timer With {.Interval = 500}
+               Dim Later As New System.Windows.Forms.Timer With {.Interval = 500}
                AddHandler Later.Tick, Sub()
                                           Later.Stop()
                                           Main.ButStop.PerformClick()

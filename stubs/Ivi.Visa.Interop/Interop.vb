@@ -2,8 +2,6 @@
 ' bus. It holds only the members PPHGPIB calls. The bus has one instrument: the supply at primary
 ' address PPH_GPIB_ADDRESS (16 unless set), reached over TCP at PPH_GPIB_HOST (127.0.0.1:1026
 ' unless set), which is where the supply's stand-in listens. Reads end at LF, kept in the reply.
-Imports System.Net.Sockets
-Imports System.Text
 
 Namespace Ivi.Visa.Interop
 

@@ -2,7 +2,6 @@
 ' members PPHCOM calls: a message-based session on the serial port named in Open, 115200 8N1,
 ' done with System.IO.Ports. Reads end at LF (kept in the reply) or after Timeout ms; they look for
 ' what has come, since Mono's serial reads do not wait on the serial wire (stubs/pty.config).
-Imports System.IO.Ports
 
 Namespace NationalInstruments.VisaNS
 

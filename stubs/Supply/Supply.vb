@@ -2,10 +2,6 @@
 ' the program's commands on 127.0.0.1 (port 1026 unless set), several connections at once over one
 ' shared state. Settings: --port N, --load OHMS (the load resistance, 10 unless set) and --lfr HZ
 ' (the line frequency, 50 or 60). Every reply ends with one LF.
-Imports System.Globalization
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Threading
 
 Public Module Program
     Public Sub Main(ByVal args() As String)
