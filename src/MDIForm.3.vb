@@ -501,6 +501,7 @@ Partial Public Class MDIForm
         Try
             TimerOK = True
             If cobType.Text = "PCURrent" Then
+                ReadNpcur()
             ElseIf cobType.Text = "LINTegration" Then
                 ' Shows a countdown that drops by one on every tick until a long-integration
                 ' reading is done.

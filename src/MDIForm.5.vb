@@ -204,7 +204,7 @@ Partial Public Class MDIForm
             Minvalue = RealCurr(0)
 
             ' Maxvalue and Minvalue are kept in fields and reused by DrawZoomPix.
-            For I = 0 To RealCount
+            For I = 0 To RealCount - 1
                 If Maxvalue < RealCurr(I) Then
                     Maxvalue = RealCurr(I)
                 End If
@@ -273,7 +273,7 @@ Partial Public Class MDIForm
                 MyPenBack.DashStyle = System.Drawing.Drawing2D.DashStyle.Solid
 
                 J = 0
-                For I = 0 To RealCount - 1
+                For I = 0 To RealCount - 2
                     ' Readings are scaled by 1000 against RealMaxY and RealMinY; only the top is
                     ' clamped. E.g. 0.05 A with 0..100 gives 175.
                     If RealCurr(I) * 1000 > RealMaxY Then

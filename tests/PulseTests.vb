@@ -7,7 +7,10 @@ Public Class PulseTests
     End Sub
 
     <Fact>
-    Public Sub PulseSetting_EachControlReachesTheSupply()
+    Public Sub PulseSetting_EachControlReachesTheSupplyAndPulseShowsTheReading()
+        App.Device.Answer("OUTP ON")
+        App.Device.Answer("sour:curr 1")
+        App.Device.Answer("sour:volt 5")
         Ui(Sub()
                Main.cobType.SelectedItem = "PCURrent"
                Assert.Equal("Mode :", Main.LabelPulseMode.Text)
@@ -22,7 +25,17 @@ Public Class PulseTests
            End Sub)
         Assert.Equal({"PCURrent", "LOW", "0.001233", "0.005", "0.2", "10"},
                      {"SENS:FUNC", "SENS:PCUR:MODE", "SENS:PCUR:TIME:LOW", "SENS:PCUR:SYNC:DELAY", "SENS:PCUR:SYNC:TLEVEL", "SENS:PCUR:AVER"}.Select(AddressOf Setting))
-        Assert.Equal("SENS:PCUR:TIME:AUTO", Received.Last)
+        Assert.Equal("SENS:PCUR:TIME:AUTO", Received.Last(Function(L) L <> "meas:pcur?"))
+        ' Timer2 shows meas:pcur? in the PULSE box: in LOW the current between bursts, a tenth
+        ' of 5 V / 10 ohm, then of 3 V.
+        Pause(1200)
+        Ui(Sub() Assert.Equal("0.0500 A", Main.LabelSourceDVM.Text))
+        App.Device.Answer("sour:volt 3")
+        Pause(1200)
+        Ui(Sub()
+               Assert.Equal("0.0300 A", Main.LabelSourceDVM.Text)
+               Main.cobType.SelectedItem = "V AND I"
+           End Sub)
     End Sub
 
     <Theory>

@@ -38,6 +38,19 @@ Public Class RealTimeTests
         Assert.InRange(RealCount, 40, 40)
         Assert.All(RealCurr.Take(40), Sub(I) Assert.Equal(0.5F, I))
         Assert.True(ZoomOK)
+        ' MAX and MIN are those of the samples recorded, and the trace stops at the last of them
+        ' (at 537 of the 50 to 550 pixels) instead of falling to 0 after it.
+        Dim Trace As New System.Drawing.Bitmap(600, 420)
+        Ui(Sub()
+               Main.DrawRealTime(System.Drawing.Graphics.FromImage(Trace))
+               Assert.Equal(RealCurr.Take(40).Max, CSng(Field("Maxvalue")))
+               Assert.Equal(RealCurr.Take(40).Min, CSng(Field("Minvalue")))
+           End Sub)
+        For X As Integer = 540 To 555
+            For Y As Integer = 100 To 365
+                Assert.False(Trace.GetPixel(X, Y).R > 150 And Trace.GetPixel(X, Y).G < 100, "red at " & X & "," & Y)
+            Next
+        Next
         Ui(Sub() Main.ButData.PerformClick(),
            Sub(Dialog)
                If TypeOf Dialog Is PPH1503.DataForm Then
