@@ -16,6 +16,8 @@ for i in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/1026) 2>/dev/null && break; s
 socat PTY,link=/tmp/ttyPPH,raw,echo=0 TCP:127.0.0.1:1026 &
 wire=$!
 cd src/bin/Debug/net48
+# Help > Contents opens Help.chm in the viewer that Mono's Help.ShowHelp runs.
+export MONO_HELP_VIEWER=xchm
 if [ -n "${DISPLAY:-}" ]; then
     mono PPH1503.exe
 else

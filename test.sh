@@ -6,6 +6,8 @@ dotnet build tests/PPH1503.Tests.vbproj -nologo -v q
 # Mono's config with stubs/pty.config, so a serial port opens on the serial wire's pty.
 export MONO_CONFIG=/tmp/pph1503-mono.config
 sed 's#</configuration>##' /etc/mono/config | cat - stubs/pty.config > "$MONO_CONFIG"
+# Help > Contents runs this viewer, as in start.sh.
+export MONO_HELP_VIEWER=xchm
 packages=$(dotnet nuget locals global-packages --list | sed 's/^[^:]*: *//')
 mkdir -p tests/results
 status=0

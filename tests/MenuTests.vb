@@ -64,10 +64,35 @@ Public Class MenuTests
     End Sub
 
     <Fact>
-    Public Sub HelpContents_ShipsHelpChmBesideTheProgram()
-        ' Mono's ShowHelp has no viewer for it and says so; the file ships all the same.
-        Ui(Sub() Main.ContentsToolStripMenuItem.PerformClick())
-        Assert.True(File.Exists(Path.Combine(Path.GetDirectoryName(GetType(PPH1503.MDIForm).Assembly.Location), "Help.chm")))
+    Public Sub HelpContents_OpensHelpChmInTheHelpViewer()
+        ' Mono's ShowHelp runs the viewer named by MONO_HELP_VIEWER (xchm, set by test.sh as by
+        ' start.sh) on Help.chm, in the folder the program runs from.
+        Dim Folder As String = Path.GetDirectoryName(GetType(PPH1503.MDIForm).Assembly.Location)
+        Dim Viewer As String = Environment.GetEnvironmentVariable("MONO_HELP_VIEWER")
+        Dim Before() As Integer = Process.GetProcessesByName(Viewer).Select(Function(P) P.Id).ToArray
+        Dim Here As String = Environment.CurrentDirectory
+        Dim Started As Process = Nothing
+        Environment.CurrentDirectory = Folder
+        Try
+            Ui(Sub() Main.ContentsToolStripMenuItem.PerformClick())
+            For I As Integer = 1 To 100
+                Started = Process.GetProcessesByName(Viewer).FirstOrDefault(Function(P) Not Before.Contains(P.Id))
+                If Started IsNot Nothing Then Exit For
+                Pause(100)
+            Next
+        Finally
+            Environment.CurrentDirectory = Here
+        End Try
+        Assert.Empty(Messages)
+        Assert.NotNull(Started)
+        Try
+            Assert.Equal("Help.chm", File.ReadAllText("/proc/" & Started.Id & "/cmdline").Split(vbNullChar)(1))
+            Assert.True(File.Exists("/proc/" & Started.Id & "/cwd/Help.chm"))
+        Finally
+            Started.Kill()
+        End Try
+        ' The page goes in as .html, which the viewer renders as a page, not as text.
+        Assert.Contains("/Help.html", File.ReadAllText(Path.Combine(Folder, "Help.chm"), Text.Encoding.ASCII))
     End Sub
 
     <Fact>
