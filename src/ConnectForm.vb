@@ -65,6 +65,8 @@ Public Class ConnectForm
             MDIForm.Timer2.Enabled = False
             MDIForm.Timer3.Enabled = False
             TimeOutS = 3000
+            ' The link in use is closed before PPH is replaced, so its port or socket is let go.
+            If PPH IsNot Nothing Then PPH.disconnect()
             If Me.usbRB.Checked Then
                 PPH = New PPHCOM
                 PPH.PortName = ComboBox1.Text

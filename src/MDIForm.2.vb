@@ -97,6 +97,7 @@ Partial Public Class MDIForm
         Dim StrFont As New Font("Arial", 8)
 
         ' Drawing on CreateGraphics is not kept, so anything that repaints the box erases it.
+        If pic IsNot Nothing Then pic.Dispose()
         pic = PictureBox1.CreateGraphics
         pic.Clear(Color.White)
         MYpen = New Pen(Color.Black, 1)
@@ -160,11 +161,11 @@ Partial Public Class MDIForm
     End Sub
 
     Private Sub WriteToFile(ByVal FileName As String, ByVal PointArray As Single(,), ByVal Current As Double, ByVal Steps As Long)
-        Dim Fileinfo As New StreamWriter(FileName, False)
+        Dim Fileinfo As StreamWriter
         Dim j As Integer
 
         If Not (Trim(FileName) = "") Then
-
+            Fileinfo = New StreamWriter(FileName, False)
 
             Try
 
@@ -302,10 +303,11 @@ Partial Public Class MDIForm
         Dim arrData As String()
         Dim i As Integer = -2
         Dim StreamReading As StreamReader
+        Dim StreamHeader As StreamReader
         If (Not (Trim(FileName) = "")) And My.Computer.FileSystem.FileExists(FileName) Then
 
             Try
-                Dim StreamHeader As New StreamReader(FileName, False)
+                StreamHeader = New StreamReader(FileName, False)
                 ' The first pass reads only the first two lines, and it rejects a step count
                 ' outside 1 to 20 before any data is read.
                 While StreamHeader.Peek > 0 And i < 0
@@ -381,7 +383,8 @@ Partial Public Class MDIForm
             Catch ex As Exception
                 MsgBox(ex.ToString)
             Finally
-
+                ' The first pass is closed here too, for a header line that does not parse.
+                If (StreamHeader IsNot Nothing) Then StreamHeader.Close()
                 If (StreamReading IsNot Nothing) Then
                     StreamReading.Close()
                 End If
@@ -445,7 +448,9 @@ Partial Public Class MDIForm
                 D(K) = (DataAll(1, K) * 25.0F) / temp
             Next K
             LastData = True
-            DrawPragram(Pic1.CreateGraphics)
+            Using G As Graphics = Pic1.CreateGraphics
+                DrawPragram(G)
+            End Using
             ButtonSendprogram.Enabled = True
             cobProgramVolt.Enabled = True
             DataOK = True
@@ -498,7 +503,8 @@ Partial Public Class MDIForm
                                 If (Retry >= 3) Then
 
                                     MsgBox("Error !")
-                                    Exit Sub
+                                    ' Ends in the Catch below, which gives the buttons back.
+                                    Throw New Exception("Error !")
                                 End If
                             End If
                             Retry = Retry + 1
@@ -506,12 +512,15 @@ Partial Public Class MDIForm
                     Next I
                     PPH.SendCMD("OUTPut ON")
                     PPH.SendCMD("TRIG:EXT:ENAB ON")
+                Else
+                    Throw New Exception("Send Error!")
                 End If
                 ToolStripStatusLabel.Text = "Running"
                 ButtonStopprogram.Enabled = True
                 ToolStripStatusLabel.Text = "Send Successful!"
             Else
                 MsgBox("Connected Error!")
+                Throw New Exception("Connected Error!")
             End If
         Catch ex As Exception
             ButtonSendprogram.Enabled = True

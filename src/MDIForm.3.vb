@@ -9,7 +9,7 @@ Partial Public Class MDIForm
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStopprogram.Click
         Try
             ' Trigger stepping is stopped before the output is switched off. Any exception skips
-            ' the remaining steps and leaves the buttons disabled.
+            ' the remaining steps, leaves the buttons disabled and is shown in a message.
             PPH.SendCMD("TRIG:EXT:ENAB OFF")
             PPH.SendQuery("TRIG:EXT:STEP:READ SYNC", AckOK)
             PPH.SendCMD("OUTPut OFF")
@@ -18,7 +18,7 @@ Partial Public Class MDIForm
             ButtonView.Enabled = True
             ButtonSource.Enabled = True
         Catch ex As Exception
-
+            MsgBox("Connected Error!")
         End Try
     End Sub
 
@@ -81,7 +81,9 @@ Partial Public Class MDIForm
         GroupBoxPicture.Visible = False
         ButtonStopprogram.Enabled = False
         ' Drawing through CreateGraphics is not kept and is lost the next time Pic1 repaints.
-        Call DrawPragram(Pic1.CreateGraphics)
+        Using G As Graphics = Pic1.CreateGraphics
+            Call DrawPragram(G)
+        End Using
     End Sub
 
     Private Sub Label11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabLimitCurr.Click
@@ -177,7 +179,9 @@ Partial Public Class MDIForm
 
         ' Pending window messages are handled before the plot area is cleared.
         Application.DoEvents()
-        PictureBox1.CreateGraphics.Clear(Color.White)
+        Using G As Graphics = PictureBox1.CreateGraphics
+            G.Clear(Color.White)
+        End Using
 
         'disable 
         SaveVANDIToolStripMenuItem.Enabled = False
@@ -446,9 +450,9 @@ Partial Public Class MDIForm
                 PPH.SendCMD("OUTPut ON")
                 Label12.Text = "ON"
                 Label12.ForeColor = Color.Green
-                Timer2.Enabled = True
-                Timer2.Interval = 250
-                Timer2.Start()
+                Timer1.Enabled = True
+                Timer1.Interval = 250
+                Timer1.Start()
             End If
         End If
     End Sub
@@ -490,7 +494,7 @@ Partial Public Class MDIForm
             TimerOK = True
             ReadNrv()
             ReadNrc()
-            If TimerOK = False Then Timer2.Enabled = False
+            If TimerOK = False Then Timer1.Enabled = False
         Catch ex As Exception
             Timer1.Enabled = False
         End Try

@@ -363,7 +363,9 @@ Partial Public Class MDIForm
                         End If
                     End If
                 End If
-                DrawZoomPix(PictureBox1.CreateGraphics())
+                Using G As Graphics = PictureBox1.CreateGraphics()
+                    DrawZoomPix(G)
+                End Using
             End If
         Catch exp As Exception
             MessageBox.Show(exp.ToString())
@@ -391,9 +393,9 @@ Partial Public Class MDIForm
         vc = Val(cobCurrdiv.Text)
         V6 = vc
         If InStr(cobCurrdiv.Text, "mA") Then
-            ' The reachable values run from 0 to 1000 / vc. Value is set to the top one so that
-            ' Vvalue works out to 0. Setting Value in code does not raise Scroll, so Vvalue stays
-            ' as it was until the bar is moved.
+            ' The reachable values run from 0 to 1000 / vc. Value is set to the top one, where
+            ' Vvalue works out to 0. Setting Value in code does not raise Scroll, so Vvalue is
+            ' set to 0 below.
             VScrollBar1.Maximum = 1000 / vc + 9
             VScrollBar1.Value = 1000 / vc
         Else
@@ -401,6 +403,7 @@ Partial Public Class MDIForm
             ' Ranges in A are treated as 1000 mA per division, with no vertical scrolling.
             V6 = 1000
         End If
+        Vvalue = 0
         ReDrawPcur()
 
     End Sub
@@ -462,7 +465,9 @@ Partial Public Class MDIForm
                 Else
                     PPH.SendCMD("SENS:PCUR:TIME:AUTO")
                 End If
-            Else
+            ElseIf NumPulseintTime.Enabled Then
+                ' Only a change the supply has not taken is reverted; the revert itself raises
+                ' this handler again and then stops here.
                 CheckBox2.Checked = False
             End If
         Else
@@ -473,7 +478,7 @@ Partial Public Class MDIForm
                 Else
                     SendIntTime()
                 End If
-            Else
+            ElseIf Not NumPulseintTime.Enabled Then
                 CheckBox2.Checked = True
             End If
         End If
@@ -645,7 +650,9 @@ Partial Public Class MDIForm
             D(i) = DataAll(1, i) * 25 / PM
 
         Next
-        DrawPragram(Pic1.CreateGraphics())
+        Using G As Graphics = Pic1.CreateGraphics()
+            DrawPragram(G)
+        End Using
     End Sub
 
     Private Sub ContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click

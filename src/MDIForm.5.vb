@@ -175,6 +175,7 @@ Partial Public Class MDIForm
             RealtimeStart = False
             Me.ButRun.Enabled = True
             Me.ButSetting.Enabled = True
+            Me.ButData.Enabled = True
             Me.ActionToolStripMenuItem.Enabled = True
             MessageBox.Show("Connection Error!")
         End Try
@@ -410,7 +411,9 @@ Partial Public Class MDIForm
     Private Sub Timer4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer4.Tick
         Try
             If RealtimeStart = True Then
-                Me.DrawRealTime(Me.PictureBox1.CreateGraphics)
+                Using G As Graphics = Me.PictureBox1.CreateGraphics
+                    Me.DrawRealTime(G)
+                End Using
             End If
         Catch ex As Exception
             Timer4.Stop()

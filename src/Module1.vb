@@ -21,7 +21,7 @@ Module Module1
     ''' </summary>
     Public PD(4999) As Single
     Public TimeOutS As Integer = 3000
-    Public Declare Function timeGetTime Lib "winmm.dll" () As Long
+    Public Declare Function timeGetTime Lib "winmm.dll" () As Integer
 
 
     '实时电流部分定义

@@ -9,7 +9,7 @@ Public Class PPHCOM
     Inherits Control
 
 
-    Public Declare Function timeGetTime Lib "winmm.dll" () As Long
+    Public Declare Function timeGetTime Lib "winmm.dll" () As Integer
 
     Public Declare Function QueryPerformanceCounter Lib "Kernel32" (ByRef X As Long) As Short
 
@@ -77,6 +77,7 @@ Public Class PPHCOM
                 Catch ex As InvalidCastException
                     MsgBox(ex.ToString)
                 Catch ex As System.Reflection.TargetInvocationException
+                    System.Windows.Forms.MessageBox.Show(ex.ToString)
                 Catch ex As System.Exception
                     System.Windows.Forms.MessageBox.Show(ex.ToString)
                 Finally
@@ -101,6 +102,7 @@ Public Class PPHCOM
         If InStr(idn, "PPH", CompareMethod.Text) = 0 Then
             If bnisOpen Then
                 mbSession.Dispose()
+                bnisOpen = False
             End If
             Return False
         Else
@@ -110,13 +112,14 @@ Public Class PPHCOM
     End Function
 
     ''' <summary>
-    ''' Pauses 100 ms, then disposes the session. bnisOpen is left as it was.
+    ''' Pauses 100 ms, then disposes the session and marks it closed.
     ''' </summary>
     Public Sub Disconnect()
         Try
             If bnisOpen Then
                 Delay(100)
                 mbSession.Dispose()
+                bnisOpen = False
             End If
         Catch ex As System.Exception
             Throw ex
@@ -276,6 +279,7 @@ Public Class PPHCOM
         Catch ex As System.Exception
             ErrMessage.Message = ErrMessage.Message & ex.Message
             tRata = False
+            SerialPort.Close()
             Throw ex
         End Try
 

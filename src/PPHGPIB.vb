@@ -5,7 +5,7 @@
 Public Class PPHGPIB
     Inherits Control
 
-    Public Declare Function timeGetTime Lib "winmm.dll" () As Long
+    Public Declare Function timeGetTime Lib "winmm.dll" () As Integer
 
     Public Declare Function QueryPerformanceCounter Lib "Kernel32" (ByRef X As Long) As Short
 
@@ -81,6 +81,7 @@ Public Class PPHGPIB
                 Catch ex As InvalidCastException
                     MsgBox(ex.ToString)
                 Catch ex As System.Reflection.TargetInvocationException
+                    System.Windows.Forms.MessageBox.Show(ex.ToString)
                 Catch ex As System.Exception
                     System.Windows.Forms.MessageBox.Show(ex.ToString)
                 Finally
@@ -97,6 +98,7 @@ Public Class PPHGPIB
                 ElseIf ex.GetType().Name = "IOException" Then
                 Else
                     If bnisOpen Then mbSession.IO.Close()
+                    bnisOpen = False
                     Throw ex
                 End If
             End Try
@@ -106,6 +108,7 @@ Public Class PPHGPIB
         ' it is missing the IO is closed and False is returned.
         If InStr(idn, "1503", CompareMethod.Text) = 0 Then
             If bnisOpen Then mbSession.IO.Close()
+            bnisOpen = False
             Return False
         Else
             Return True
@@ -113,13 +116,14 @@ Public Class PPHGPIB
     End Function
 
     ''' <summary>
-    ''' Closes the IO after a 100 ms pause. bnisOpen is left as it was.
+    ''' Closes the IO after a 100 ms pause and marks it closed.
     ''' </summary>
     Public Sub Disconnect()
         Try
             If bnisOpen Then
                 Delay(100)
                 mbSession.IO.Close()
+                bnisOpen = False
             End If
         Catch ex As System.Exception
             Throw ex

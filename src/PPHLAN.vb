@@ -10,7 +10,7 @@ Imports System.Net
 Public Class PPHLAN
     Inherits Control
 
-    Public Declare Function timeGetTime Lib "winmm.dll" () As Long
+    Public Declare Function timeGetTime Lib "winmm.dll" () As Integer
 
     Public Declare Function QueryPerformanceCounter Lib "Kernel32" (ByRef X As Long) As Short
 
@@ -72,8 +72,9 @@ Public Class PPHLAN
         Do
             tRetry = False
             Try
-                ' Each attempt starts from a new socket, replacing the one made at field
-                ' initialisation.
+                ' Each attempt starts from a new socket; the one before it, made at field
+                ' initialisation or by the last attempt, is closed first.
+                Sclient.Close()
                 Sclient = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
                 ' IPAddress.Parse throws FormatException for a host name or malformed text. That
                 ' error is rethrown, not retried.
@@ -93,6 +94,8 @@ Public Class PPHLAN
                     tRetry = True
                 ElseIf ex.GetType().Name = "IOException" Then
                 Else
+                    Sclient.Close()
+                    IpisOpen = False
                     Throw ex
                 End If
             End Try
@@ -102,6 +105,7 @@ Public Class PPHLAN
         If InStr(idn, "PPH", CompareMethod.Text) = 0 Then
             If IpisOpen Then
                 Sclient.Close()
+                IpisOpen = False
             End If
             Return False
         Else
@@ -111,12 +115,13 @@ Public Class PPHLAN
     End Function
 
     ''' <summary>
-    ''' Disconnect(True) allows the socket to be reused, then waits 500 ms. IpisOpen stays True.
+    ''' Disconnect(True) allows the socket to be reused, then waits 500 ms. IpisOpen becomes False.
     ''' </summary>
     Public Sub Disconnect()
         Try
             If IpisOpen Then
                 Sclient.Disconnect(True)
+                IpisOpen = False
                 Delay(500)
             End If
         Catch ex As System.Exception
@@ -161,8 +166,14 @@ Public Class PPHLAN
 
         Try
             If Me.SendCMD(Command) Then
-                ' A single ReceiveFrom call is taken as the whole reply.
+                ' The reply may come in several segments: it is received until its last byte is
+                ' the LF that ends it, or the link closes.
                 temp = Sclient.ReceiveFrom(tRecv, clientport)
+                Do While temp > 0 AndAlso tRecv(temp - 1) <> 10
+                    ctr = Sclient.Receive(tRecv, temp, tRecv.Length - temp, SocketFlags.None)
+                    If ctr = 0 Then Exit Do
+                    temp = temp + ctr
+                Loop
                 BuffStr = System.Text.Encoding.ASCII.GetString(tRecv)
                 ' Keeps temp - 1 characters and drops the last received byte: 12 bytes received
                 ' gives 11 characters. If 0 bytes arrive the length is -1 and Mid throws.
