@@ -65,8 +65,14 @@ Public Class ConnectForm
             MDIForm.Timer2.Enabled = False
             MDIForm.Timer3.Enabled = False
             TimeOutS = 3000
-            ' The link in use is closed before PPH is replaced, so its port or socket is let go.
-            If PPH IsNot Nothing Then PPH.disconnect()
+            ' The link in use is closed before PPH is replaced, so its port or socket is let go;
+            ' as on closing the window, a link that fails to close does not stop the new one.
+            If PPH IsNot Nothing Then
+                Try
+                    PPH.disconnect()
+                Catch ex As Exception
+                End Try
+            End If
             If Me.usbRB.Checked Then
                 PPH = New PPHCOM
                 PPH.PortName = ComboBox1.Text

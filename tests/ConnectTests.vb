@@ -22,9 +22,12 @@ Public Class ConnectTests
         Assert.Empty(Messages)
     End Sub
 
-    <Fact>
-    Public Sub Connect_Lan_ShowsTheSupplysSettings()
-        ConnectAndRead("LAN", "127.0.0.1", 4.5D)
+    ''' <summary>Over the slow link each reply's LF comes in a segment of its own.</summary>
+    <Theory>
+    <InlineData("127.0.0.1")>
+    <InlineData(SlowLink.Address)>
+    Public Sub Connect_Lan_ShowsTheSupplysSettings(ByVal Address As String)
+        ConnectAndRead("LAN", Address, 4.5D)
     End Sub
 
     <Fact>
@@ -35,6 +38,19 @@ Public Class ConnectTests
     <Fact>
     Public Sub Connect_Gpib_ShowsTheSupplysSettings()
         ConnectAndRead("GPIB", "16", 2.5D)
+    End Sub
+
+    ''' <summary>Connecting again closes the link in use, which then says so when asked.</summary>
+    <Theory>
+    <InlineData("LAN", "127.0.0.1", "Serialport Closed")>
+    <InlineData("USB", ProgramFixture.SerialLink, "Serialport Closed")>
+    <InlineData("GPIB", "16", "Port Closed")>
+    Public Sub Connect_AgainClosesTheLinkInUse(ByVal Kind As String, ByVal Address As String, ByVal Closed As String)
+        Connect(Kind, Address)
+        Dim Old As Object = PPH
+        Connect(Kind, Address)
+        Assert.Empty(Messages)
+        Assert.Equal(Closed, Assert.ThrowsAny(Of Exception)(Sub() Old.GetIDN()).Message)
     End Sub
 
     <Fact>

@@ -13,6 +13,7 @@ Public Class ProgramFixture
     Public Const SerialLink As String = "/tmp/ttyPPHtest"
     Public ReadOnly Device As New Supply.Supply(10, 50)
     Private ReadOnly Server As New Supply.Server(Device, 1026)
+    Public ReadOnly Link As New SlowLink(Device)
     Private ReadOnly Wire As Process
     Private UiThread As Thread
     Public MainForm As Form
@@ -71,6 +72,7 @@ Public Class ProgramFixture
         UiThread.Join(10000)
         Wire.Kill()
         Server.Stop()
+        Link.Cut()
     End Sub
 End Class
 
@@ -218,5 +220,65 @@ Public MustInherit Class ProgramTest
         Dim Owner As Object = GetType(CommonDialog).GetNestedType("DialogForm", Flags Or BindingFlags.NonPublic).GetField("owner", Flags).GetValue(Dialog)
         CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Owner), ComboBox).Text = Path
         CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Owner), Button).PerformClick()
+    End Sub
+End Class
+
+''' <summary>
+''' A second way to the supply's stand-in, at 127.0.0.3 on PPHLAN's port: it answers through the
+''' same Supply, but sends each reply's LF a moment after the rest, as a reply that comes in two
+''' TCP segments. A line that starts with Refused is answered NAK; Cut closes the links.
+''' </summary>
+Public Class SlowLink
+    Public Const Address As String = "127.0.0.3"
+    Public Refused As String
+    Private ReadOnly Listener As New TcpListener(IPAddress.Parse(Address), 1026)
+    Private ReadOnly Clients As New List(Of TcpClient)
+
+    Public Sub New(ByVal Device As Supply.Supply)
+        Listener.Start()
+        Dim Accepting As New Thread(Sub()
+                                        Try
+                                            Do
+                                                Dim Client As TcpClient = Listener.AcceptTcpClient()
+                                                SyncLock Clients
+                                                    Clients.Add(Client)
+                                                End SyncLock
+                                                Dim Serving As New Thread(Sub() Serve(Device, Client)) With {.IsBackground = True}
+                                                Serving.Start()
+                                            Loop
+                                        Catch ex As SocketException
+                                        End Try
+                                    End Sub) With {.IsBackground = True}
+        Accepting.Start()
+    End Sub
+
+    Private Sub Serve(ByVal Device As Supply.Supply, ByVal Client As TcpClient)
+        Try
+            Dim Stream As NetworkStream = Client.GetStream()
+            Dim Reader As New StreamReader(Stream, Text.Encoding.ASCII)
+            Dim Line As String = Reader.ReadLine()
+            Do Until Line Is Nothing
+                Dim Reply As String = Device.Answer(Line.Trim)
+                If Reply IsNot Nothing Then
+                    If Refused IsNot Nothing AndAlso Line.StartsWith(Refused) Then Reply = "NAK"
+                    Stream.Write(Text.Encoding.ASCII.GetBytes(Reply), 0, Reply.Length)
+                    Thread.Sleep(50)
+                    Stream.WriteByte(10)
+                End If
+                Line = Reader.ReadLine()
+            Loop
+        Catch ex As Exception
+            ' The link was cut.
+        End Try
+    End Sub
+
+    ''' <summary>Closes every link, as a supply that goes away does.</summary>
+    Public Sub Cut()
+        SyncLock Clients
+            For Each Client As TcpClient In Clients
+                Client.Close()
+            Next
+            Clients.Clear()
+        End SyncLock
     End Sub
 End Class

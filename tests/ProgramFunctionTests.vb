@@ -96,4 +96,28 @@ Public Class ProgramFunctionTests
            End Sub)
         Assert.Equal({"OFF", "OFF"}, {"OUTP", "TRIG:EXT:ENAB"}.Select(AddressOf Setting))
     End Sub
+
+    ''' <summary>A step the supply refuses four times, or a refused step read setup, ends the send.</summary>
+    <Theory>
+    <InlineData("trig:ext:step ", "Error !", 4)>
+    <InlineData("TRIG:EXT:STEP:READ NONE", Nothing, 0)>
+    Public Sub Send_RefusedBySupplyFailsAndGivesTheButtonsBack(ByVal Refused As String, ByVal Message As String, ByVal Tries As Integer)
+        Connect("LAN", SlowLink.Address)
+        Steps(1D, {"1", "2"})
+        App.Link.Refused = Refused
+        Try
+            Ui(Sub()
+                   Main.ButtonView.PerformClick()
+                   Main.ButtonSendprogram.PerformClick()
+                   Assert.Equal("Send Error!", Main.ToolStripStatusLabel.Text)
+                   Assert.True(Main.ButtonSendprogram.Enabled And Main.ButtonView.Enabled And Main.ButtonSource.Enabled)
+                   Assert.False(Main.ButtonStopprogram.Enabled)
+               End Sub)
+        Finally
+            App.Link.Refused = Nothing
+        End Try
+        Assert.Equal(If(Message Is Nothing, {}, {Message}), Messages)
+        Assert.Equal(Tries, Received.Count(Function(L) L.StartsWith("trig:ext:step 1,")))
+        Assert.Equal("OFF", Setting("OUTP"))
+    End Sub
 End Class

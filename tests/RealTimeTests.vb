@@ -89,6 +89,19 @@ Public Class RealTimeTests
            End Sub)
     End Sub
 
+    <Fact>
+    Public Sub RealTime_LostLinkEndsTheRunWithItsMessageAndTheButtonsBack()
+        Connect("LAN", SlowLink.Address)
+        Settings(2, 50, 600, 0)
+        App.Link.Cut()
+        Ui(Sub()
+               Main.ButRun.PerformClick()
+               Assert.True(Main.ButRun.Enabled And Main.ButSetting.Enabled And Main.ButData.Enabled And Main.ActionToolStripMenuItem.Enabled)
+           End Sub)
+        Assert.Equal({"Connection Error!"}, Messages)
+        Assert.False(ZoomOK)
+    End Sub
+
     <Theory>
     <InlineData(2, 50, 0, 0, 10, 1)>
     <InlineData(2, 50, 600, 0, 2, 0)>
