@@ -6,10 +6,10 @@ Partial Public Class MDIForm
     Inherits System.Windows.Forms.Form
 
     Sub ReadNpcur()
-        Dim Z1 As String = ""
+        Dim Reply As String = ""
         Try
-            PPH.SendQuery("meas:pcur?", Z1)
-            LabelSourceDVM.Text = Format(Math.Round(Val(Z1), 4), "0.0000") & " A"
+            PPH.SendQuery("meas:pcur?", Reply)
+            LabelSourceDVM.Text = Format(Math.Round(Val(Reply), 4), "0.0000") & " A"
         Catch ex As Exception
             Timer2.Enabled = False
             MsgBox("Connected Error!")
@@ -20,19 +20,19 @@ Partial Public Class MDIForm
 
 
     Sub ReadNrc()
-        Dim Z1, Z2 As String
-        Z1 = ""
-        Z2 = ""
+        Dim Reply, Unit As String
+        Reply = ""
+        Unit = ""
         Try
-            PPH.SendQuery("meas:curr?", Z1)
+            PPH.SendQuery("meas:curr?", Reply)
             If (cobRang.Text = "5mA") Then
-                Z2 = "mA"
+                Unit = "mA"
                 ' On the 5mA range the reading is shown in mA (multiplied by 1000); otherwise it
                 ' is shown in A.
-                LabelSourceCurr.Text = Format(Math.Round(Val(Z1) * 1000, 4), "0.0000") & Z2
+                LabelSourceCurr.Text = Format(Math.Round(Val(Reply) * 1000, 4), "0.0000") & Unit
             Else
-                Z2 = " A"
-                LabelSourceCurr.Text = Format(Math.Round(Val(Z1), 4), "0.0000") & Z2
+                Unit = " A"
+                LabelSourceCurr.Text = Format(Math.Round(Val(Reply), 4), "0.0000") & Unit
             End If
         Catch ex As Exception
             ' The timer is stopped so that a lost link shows one message instead of one per tick.
@@ -44,19 +44,19 @@ Partial Public Class MDIForm
 
 
     Sub ReadNrv()
-        Dim Z1 As String = ""
-        ' Errors are ignored here. If Z1 stays empty, Val gives 0 and the label shows 0.000 V.
+        Dim Reply As String = ""
+        ' Errors are ignored here. If Reply stays empty, Val gives 0 and the label shows 0.000 V.
         On Error Resume Next
-        PPH.SendQuery("meas:volt?", Z1)
-        LabelSourceVolt.Text = Format(Math.Round(Val(Z1), 3), "0.000") & " V"
+        PPH.SendQuery("meas:volt?", Reply)
+        LabelSourceVolt.Text = Format(Math.Round(Val(Reply), 3), "0.000") & " V"
 
     End Sub
 
     Sub ReadDVM()
-        Dim Z1 As String = ""
+        Dim Reply As String = ""
         Try
-            PPH.SendQuery("meas:dvm?", Z1)
-            LabelSourceDVM.Text = Format(Math.Round(Val(Z1), 3), "0.000") & "  v"
+            PPH.SendQuery("meas:dvm?", Reply)
+            LabelSourceDVM.Text = Format(Math.Round(Val(Reply), 3), "0.000") & "  v"
         Catch ex As Exception
             Timer2.Enabled = False
             MsgBox("Connected Error!")
@@ -65,12 +65,12 @@ Partial Public Class MDIForm
     End Sub
 
     Sub ReadCurrent()
-        Dim Z1 As String = ""
+        Dim Reply As String = ""
         Try
-            PPH.SendQuery("sour:curr?", Z1)
+            PPH.SendQuery("sour:curr?", Reply)
             ' A value outside the control's range throws, and that error is reported here as a
             ' connection error.
-            NumCurr.Value = Val(Z1)
+            NumCurr.Value = Val(Reply)
             Call ReadNrc()
         Catch ex As Exception
             MsgBox("Connected Error!")
@@ -79,10 +79,10 @@ Partial Public Class MDIForm
     End Sub
 
     Sub ReadVoltage()
-        Dim Z1 As String = ""
+        Dim Reply As String = ""
         Try
-            PPH.SendQuery("sour:volt?", Z1)
-            NumVolt.Value = Val(Z1)
+            PPH.SendQuery("sour:volt?", Reply)
+            NumVolt.Value = Val(Reply)
             Call ReadNrv()
         Catch ex As Exception
             MsgBox("Connected Error!")
@@ -124,12 +124,12 @@ Partial Public Class MDIForm
         pic.ScaleTransform(1, -1)
 
         For I = 0 To 500 Step 50
-            ' The label under column k reads Szoom + k * C6.
-            pic.DrawString(Format(Szoom + C6 * (I / 50), "0.0"), StrFont, MySolidBrush, I - 10, 5)
+            ' The label under column k reads Szoom + k * TimeDiv.
+            pic.DrawString(Format(Szoom + TimeDiv * (I / 50), "0.0"), StrFont, MySolidBrush, I - 10, 5)
         Next
 
         For J = 0 To 360 Step 72
-            pic.DrawString(Str(Vvalue + V6 * J / NumVC), StrFont, MySolidBrush, -30, 0 - J - 5)
+            pic.DrawString(Str(Vvalue + CurrDiv * J / NumVC), StrFont, MySolidBrush, -30, 0 - J - 5)
         Next
 
 
@@ -152,11 +152,11 @@ Partial Public Class MDIForm
 
     End Sub
 
-    Private Sub MDImain_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub MDIForm_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
 
     End Sub
 
-    Private Sub ToolsMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click, ConnectMenu.Click
+    Private Sub ConnectMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click, ConnectMenu.Click
         ConnectForm.ShowDialog(Me)
     End Sub
 
@@ -204,7 +204,7 @@ Partial Public Class MDIForm
         ' Setting numStep first raises its ValueChanged handler, which resizes the grid to Nstep
         ' rows before the cells are filled.
         numStep.Value = Nstep
-        NumericUpDown6.Value = CurrentLimit
+        NumLimitCurr.Value = CurrentLimit
         For I = 0 To Nstep - 1
             ProDataGridView.CurrentCell = ProDataGridView(1, I)
             ProDataGridView.CurrentCell.Value = DataAll(0, I)
@@ -266,7 +266,7 @@ Partial Public Class MDIForm
                 temp1 = CType(ProDataGridView.CurrentCell.Value, Single)
                 ' The allowed voltage depends on the current limit: below 3.2 A, steps may go up
                 ' to 15.2 V; at 3.2 A or more, only up to 9.2 V.
-                If (NumericUpDown6.Value < 3.2) Then
+                If (NumLimitCurr.Value < 3.2) Then
                     If (temp1 <= 15.2) Then
                         DataAll(1, x) = temp1
                     Else
@@ -394,9 +394,9 @@ Partial Public Class MDIForm
         End If
     End Sub
 
-    Private Sub NumericUpDown8_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numStep.ValueChanged
+    Private Sub numStep_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numStep.ValueChanged
         Dim I As Integer
-        If (ch = True) Then
+        If (Loaded = True) Then
             If (numStep.Value > st) Then
                 ' st holds the current row count. New rows get their step index in column 0.
                 For I = st To numStep.Value - 1
@@ -413,21 +413,21 @@ Partial Public Class MDIForm
             End If
             st = numStep.Value
         Else
-            ch = False
+            Loaded = False
 
         End If
     End Sub
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonView.Click
+    Private Sub ButtonView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonView.Click
         Dim K As Integer
-        Dim temp As Single
+        Dim VoltDiv As Single
         Sum = 0.0
         Select Case cobProgramVolt.SelectedIndex
             Case 4
-                temp = 0.05
+                VoltDiv = 0.05
             Case 5
-                temp = 0.01
+                VoltDiv = 0.01
             Case Else
-                temp = Val(cobProgramVolt.Text)
+                VoltDiv = Val(cobProgramVolt.Text)
         End Select
         If numStep.Value > 0 Then
             ReDim DataAll(1, numStep.Value - 1)
@@ -443,20 +443,20 @@ Partial Public Class MDIForm
                 ' Times are scaled so the whole program fills 300 units of width. For example,
                 ' steps of 1 s and 3 s give 75 and 225.
                 Tim(K) = (DataAll(0, K) / Sum) * 300.0F
-                ' Each temp volts of the selected scale maps to 25 units of height. For example, 2
-                ' V at a scale of 0.5 gives 100.
-                D(K) = (DataAll(1, K) * 25.0F) / temp
+                ' Each VoltDiv volts of the selected scale maps to 25 units of height. For example,
+                ' 2 V at a scale of 0.5 gives 100.
+                D(K) = (DataAll(1, K) * 25.0F) / VoltDiv
             Next K
             LastData = True
             Using G As Graphics = Pic1.CreateGraphics
-                DrawPragram(G)
+                DrawProgram(G)
             End Using
             ButtonSendprogram.Enabled = True
             cobProgramVolt.Enabled = True
             DataOK = True
         End If
     End Sub
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSendprogram.Click
+    Private Sub ButtonSendprogram_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSendprogram.Click
         Dim I As Integer
         Dim response As String = ""
         Dim Retry As Integer
@@ -481,7 +481,7 @@ Partial Public Class MDIForm
                 ' after every step has been acknowledged.
                 PPH.SendCMD("OUTPut OFF")
                 PPH.SendCMD("SENSe:FUNCtion VOLTage")
-                PPH.SendCMD("CURRent " & NumericUpDown6.Value)
+                PPH.SendCMD("CURRent " & NumLimitCurr.Value)
                 PPH.SendQuery("TRIG:EXT:STEP:READ NONE", Ansquery)
                 Ansquery = Replace(Ansquery, vbLf, "")
                 If (Ansquery = "ACK") Then

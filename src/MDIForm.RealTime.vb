@@ -15,13 +15,13 @@ Partial Public Class MDIForm
     Private PoX As Integer, PoY As Integer
     '缩放与滚动
     Private Szoom As Single
-    Private C6 As Single = 16.7
+    Private TimeDiv As Single = 16.7
     Private Nzoom As Integer = 5000
     Private Zoomin As Single = 0.1
     Private Tms As String = "ms"
     Private Hvalue As Integer
     Private Vvalue As Single
-    Private V6 As Single = 1000
+    Private CurrDiv As Single = 1000
     Private NumVC As Integer = 72
     '程序功能
     Private DataAll As Single(,)
@@ -51,8 +51,8 @@ Partial Public Class MDIForm
         Timer3.Enabled = False
         Timer4.Enabled = False
         PPH.SendCMD("outp off")
-        Label12.Text = "OFF"
-        Label12.ForeColor = Color.Red
+        LabelOutput.Text = "OFF"
+        LabelOutput.ForeColor = Color.Red
         If cobType.Text = "V AND I" Then Timer1.Enabled = False
         Me.LabelSourceVolt.Text = "0.000   V"
         Me.LabelSourceCurr.Text = "0.0000  A"
@@ -401,7 +401,7 @@ Partial Public Class MDIForm
     End Sub
 
 
-    Private Sub ButSaveReal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButSetting.Click
+    Private Sub ButSetting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButSetting.Click
         SettingForm.ShowDialog(Me)
     End Sub
 
@@ -435,7 +435,7 @@ Partial Public Class MDIForm
         Me.ActionToolStripMenuItem.Enabled = True
     End Sub
 
-    Private Sub ButLoadReal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButData.Click
+    Private Sub ButData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButData.Click
         DataForm.ShowDialog(Me)
 
     End Sub
@@ -443,7 +443,7 @@ Partial Public Class MDIForm
     ''' <summary>
     ''' Not wrapped in Try, so a failed send propagates out of this handler.
     ''' </summary>
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.ToolStripStatusLabel.Text = "Reading........."
         PPH.SendCMD("sens:pcur:sync off") '必须
         ' Both settings are sent before DrawPcur reads the waveform.

@@ -12,7 +12,7 @@ Partial Class MDIForm
     Friend WithEvents ButtonDataload As System.Windows.Forms.Button
     Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
     Friend WithEvents GroupBoxPicture As System.Windows.Forms.GroupBox
-    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents LabelOutput As System.Windows.Forms.Label
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents Timer2 As System.Windows.Forms.Timer
     Friend WithEvents ToolStripButton4 As System.Windows.Forms.ToolStripButton
@@ -38,7 +38,7 @@ Partial Class MDIForm
     Friend WithEvents cobProgramVolt As System.Windows.Forms.ComboBox
     Friend WithEvents LabelPulseAver As System.Windows.Forms.Label
     Friend WithEvents NumPulseAver As System.Windows.Forms.NumericUpDown
-    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxAuto As System.Windows.Forms.CheckBox
     Friend WithEvents Timer3 As System.Windows.Forms.Timer
     Friend WithEvents Setup As System.Windows.Forms.DataGridViewButtonColumn
     Friend WithEvents Time As System.Windows.Forms.DataGridViewTextBoxColumn

@@ -128,52 +128,52 @@ Partial Public Class MDIForm
                 MsgBox("Connect Error!")
                 Exit Sub
             End If
-            Label12.Text = "OFF"
-            Label12.ForeColor = Color.Red
+            LabelOutput.Text = "OFF"
+            LabelOutput.ForeColor = Color.Red
             ReadCurrent()
             ReadVoltage()
         End If
     End Sub
 
-    Private Sub NumericUpDown7_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumintRate.ValueChanged
+    Private Sub NumintRate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumintRate.ValueChanged
         SendPLC()
 
     End Sub
 
-    Private Sub ComboBox7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobLimMode.SelectedIndexChanged
+    Private Sub cobLimMode_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobLimMode.SelectedIndexChanged
         Sendlimmode()
 
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobPowOnSetup.SelectedIndexChanged
+    Private Sub cobPowOnSetup_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobPowOnSetup.SelectedIndexChanged
         Sendpos()
 
     End Sub
 
-    Private Sub ComboBox4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobRelaycon.SelectedIndexChanged
+    Private Sub cobRelaycon_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobRelaycon.SelectedIndexChanged
         Sendrel()
 
     End Sub
 
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxOVP.CheckedChanged
+    Private Sub CheckBoxOVP_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxOVP.CheckedChanged
         SendovpOK()
 
     End Sub
 
-    Private Sub NumericUpDown9_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numOVP.ValueChanged
+    Private Sub numOVP_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numOVP.ValueChanged
         Sendovp()
     End Sub
 
-    Private Sub ComboBox5_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobRecallSetup.SelectedIndexChanged
+    Private Sub cobRecallSetup_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobRecallSetup.SelectedIndexChanged
         Sendrcl()
 
     End Sub
 
-    Private Sub ComboBox6_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobTimediv.SelectedIndexChanged
+    Private Sub cobTimediv_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobTimediv.SelectedIndexChanged
         Dim TC As Integer
         TC = Val(cobTimediv.Text)
-        C6 = TC
+        TimeDiv = TC
 
         ' Val reads the leading number, so "50us" gives 50. With TC 100, Nzoom = 30, Zoomin = 500
         ' / 30 = 16.7 and Maximum = 166 + 9. The +9 matters with LargeChange 10, because the
@@ -201,7 +201,7 @@ Partial Public Class MDIForm
         Else
             ' Any unit other than us or ms shows all 5000 samples at 0.1 px each, on a single
             ' page.
-            C6 = 16.7
+            TimeDiv = 16.7
             Nzoom = 5000
             Zoomin = 0.1
             HScrollBar1.Maximum = 9
@@ -230,10 +230,10 @@ Partial Public Class MDIForm
                 Exit For
             End If
             ' Current in A times 1000 gives mA, minus the vertical offset, over five divisions.
-            ' For example, 0.25 A with Vvalue 0 and V6 100 gives 250 / 500 = 0.5, which is y =
+            ' For example, 0.25 A with Vvalue 0 and CurrDiv 100 gives 250 / 500 = 0.5, which is y =
             ' 180.
-            Pia = (PD(Hvalue + i) * 1000 - Vvalue) / (V6 * 5)
-            Pia1 = (PD(Hvalue + i + 1) * 1000 - Vvalue) / (V6 * 5)
+            Pia = (PD(Hvalue + i) * 1000 - Vvalue) / (CurrDiv * 5)
+            Pia1 = (PD(Hvalue + i + 1) * 1000 - Vvalue) / (CurrDiv * 5)
             ' Both ends are clamped to 0..1 so the trace never leaves the 0..360 px band.
             If Pia < 0 Then
                 Pia = 0
@@ -255,8 +255,8 @@ Partial Public Class MDIForm
         ' After a full loop i equals Nzoom - 1, so this draws the page's last segment. After an
         ' early exit this test fails and nothing more is drawn.
         If Hvalue + i <= 4998 Then
-            Pia = (PD(Hvalue + i) * 1000 - Vvalue) / (V6 * 5)
-            Pia1 = (PD(Hvalue + i + 1) * 1000 - Vvalue) / (V6 * 5)
+            Pia = (PD(Hvalue + i) * 1000 - Vvalue) / (CurrDiv * 5)
+            Pia1 = (PD(Hvalue + i + 1) * 1000 - Vvalue) / (CurrDiv * 5)
             If Pia < 0 Then
                 Pia = 0
             End If
@@ -282,7 +282,7 @@ Partial Public Class MDIForm
 
     Private Sub HScrollBar1_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBar1.Scroll
 
-        Szoom = HScrollBar1.Value * 10 * C6
+        Szoom = HScrollBar1.Value * 10 * TimeDiv
         ' Hvalue is the first sample of the page. Szoom is the page start in time/div units, at
         ' ten divisions per page. For example, page 3 at 50 us gives 1500.
         Hvalue = HScrollBar1.Value * Nzoom
@@ -388,10 +388,10 @@ Partial Public Class MDIForm
         End If
     End Sub
 
-    Private Sub ComboBox9_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobCurrdiv.SelectedIndexChanged
+    Private Sub cobCurrdiv_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobCurrdiv.SelectedIndexChanged
         Dim vc As Integer
         vc = Val(cobCurrdiv.Text)
-        V6 = vc
+        CurrDiv = vc
         If InStr(cobCurrdiv.Text, "mA") Then
             ' The reachable values run from 0 to 1000 / vc. Value is set to the top one, where
             ' Vvalue works out to 0. Setting Value in code does not raise Scroll, so Vvalue is
@@ -401,7 +401,7 @@ Partial Public Class MDIForm
         Else
             VScrollBar1.Maximum = 9
             ' Ranges in A are treated as 1000 mA per division, with no vertical scrolling.
-            V6 = 1000
+            CurrDiv = 1000
         End If
         Vvalue = 0
         ReDrawPcur()
@@ -411,13 +411,13 @@ Partial Public Class MDIForm
     Private Sub VScrollBar1_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles VScrollBar1.Scroll
         ' The bar is inverted, and the result is the mA at the bottom edge of the view. For
         ' example, Maximum 19, Value 4 and 100 mA/div give 600.
-        Vvalue = (VScrollBar1.Maximum - VScrollBar1.Value - 9) * V6
+        Vvalue = (VScrollBar1.Maximum - VScrollBar1.Value - 9) * CurrDiv
         ReDrawPcur()
 
     End Sub
 
 
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonReload.Click
+    Private Sub ButtonReload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonReload.Click
         Dim Inp1 As String
         Dim Inp2 As String
         Inp1 = ""
@@ -440,7 +440,7 @@ Partial Public Class MDIForm
 
     End Sub
 
-    Private Sub NumericUpDown10_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumPulseAver.ValueChanged
+    Private Sub NumPulseAver_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumPulseAver.ValueChanged
         If IsSendOK = True Then
             SendAverRead()
         End If
@@ -448,13 +448,13 @@ Partial Public Class MDIForm
 
 
     Private Sub Pic1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Pic1.Paint
-        DrawPragram(e.Graphics)
+        DrawProgram(e.Graphics)
     End Sub
 
-    Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
+    Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxAuto.CheckedChanged
 
 
-        If CheckBox2.Checked Then
+        If CheckBoxAuto.Checked Then
             If IsSendOK Then
                 NumPulseintTime.Enabled = False
                 If cobType.Text = "LINTegration" Then
@@ -468,7 +468,7 @@ Partial Public Class MDIForm
             ElseIf NumPulseintTime.Enabled Then
                 ' Only a change the supply has not taken is reverted; the revert itself raises
                 ' this handler again and then stops here.
-                CheckBox2.Checked = False
+                CheckBoxAuto.Checked = False
             End If
         Else
             If IsSendOK Then
@@ -479,12 +479,12 @@ Partial Public Class MDIForm
                     SendIntTime()
                 End If
             ElseIf Not NumPulseintTime.Enabled Then
-                CheckBox2.Checked = True
+                CheckBoxAuto.Checked = True
             End If
         End If
     End Sub
 
-    Private Sub GroupBox8_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles GroupBoxPicture.Paint
+    Private Sub GroupBoxPicture_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles GroupBoxPicture.Paint
 
     End Sub
 
@@ -520,7 +520,7 @@ Partial Public Class MDIForm
 
     End Sub
 
-    Public Sub DrawPragram(ByVal Pic As System.Drawing.Graphics)
+    Public Sub DrawProgram(ByVal Pic As System.Drawing.Graphics)
         Dim i As Integer
         Dim j As Integer
         Dim K As Integer
@@ -626,17 +626,17 @@ Partial Public Class MDIForm
 
     Private Sub cobProgramVolt_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobProgramVolt.SelectedIndexChanged
         Dim i As Integer
-        Dim PM As Single
+        Dim VoltDiv As Single
         Select Case cobProgramVolt.SelectedIndex
 
             Case 4
-                PM = 0.05
+                VoltDiv = 0.05
 
             Case 5
-                PM = 0.01
+                VoltDiv = 0.01
 
             Case Else
-                PM = Val(cobProgramVolt.Text)
+                VoltDiv = Val(cobProgramVolt.Text)
 
         End Select
 
@@ -645,13 +645,13 @@ Partial Public Class MDIForm
 
         For i = 0 To numStep.Value - 1
 
-            ' PM volts map to one 25 px division. For example, 3 V with PM 1 gives 75 px. Indexes
-            ' 4 and 5 use fixed scales instead of the item text.
-            D(i) = DataAll(1, i) * 25 / PM
+            ' VoltDiv volts map to one 25 px division. For example, 3 V with VoltDiv 1 gives 75 px.
+            ' Indexes 4 and 5 use fixed scales instead of the item text.
+            D(i) = DataAll(1, i) * 25 / VoltDiv
 
         Next
         Using G As Graphics = Pic1.CreateGraphics()
-            DrawPragram(G)
+            DrawProgram(G)
         End Using
     End Sub
 

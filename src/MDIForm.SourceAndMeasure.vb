@@ -6,7 +6,7 @@ Imports NationalInstruments.VisaNS
 Partial Public Class MDIForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStopprogram.Click
+    Private Sub ButtonStopprogram_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStopprogram.Click
         Try
             ' Trigger stepping is stopped before the output is switched off. Any exception skips
             ' the remaining steps, leaves the buttons disabled and is shown in a message.
@@ -22,7 +22,7 @@ Partial Public Class MDIForm
         End Try
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLoad.Click
+    Private Sub ButtonLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLoad.Click
         Dim OFD As New OpenFileDialog
         OFD.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
         OFD.Filter = "Curve File (*.CSV)|*.CSV"
@@ -33,7 +33,7 @@ Partial Public Class MDIForm
         End If
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSaveAs.Click
+    Private Sub ButtonSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSaveAs.Click
         Dim Sfd As New SaveFileDialog
         Dim ss As String
         Sfd.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
@@ -48,16 +48,16 @@ Partial Public Class MDIForm
             GetData(DataAll, Convert.ToInt32(numStep.Value))
             ' GetData sets DataError on bad entries, and then the file is not written.
             If DataError = True Then Exit Sub
-            WriteToFile(FileName, DataAll, NumericUpDown6.Value, Convert.ToInt32(numStep.Value))
+            WriteToFile(FileName, DataAll, NumLimitCurr.Value, Convert.ToInt32(numStep.Value))
             MsgBox("The Data is saved to " & FileName & """.")
             Exit Sub
         End If
         Exit Sub
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSource.Click
+    Private Sub ButtonSource_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSource.Click
         If AckOK <> "" Then
-            NumCurr.Value = NumericUpDown6.Value
+            NumCurr.Value = NumLimitCurr.Value
         End If
         Panel1.SendToBack()
         ButtonSource.FlatStyle = FlatStyle.Flat
@@ -66,11 +66,11 @@ Partial Public Class MDIForm
         ButtonSource.Enabled = False
         ButtonProgram.Enabled = True
         GroupBoxPicture.Visible = True
-        Label12.Text = "OFF"
-        Label12.ForeColor = Color.Red
+        LabelOutput.Text = "OFF"
+        LabelOutput.ForeColor = Color.Red
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonProgram.Click
+    Private Sub ButtonProgram_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonProgram.Click
         TimerOK = False
         Panel1.BringToFront()
         ButtonProgram.FlatStyle = FlatStyle.Flat
@@ -82,28 +82,28 @@ Partial Public Class MDIForm
         ButtonStopprogram.Enabled = False
         ' Drawing through CreateGraphics is not kept and is lost the next time Pic1 repaints.
         Using G As Graphics = Pic1.CreateGraphics
-            Call DrawPragram(G)
+            Call DrawProgram(G)
         End Using
     End Sub
 
-    Private Sub Label11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabLimitCurr.Click
+    Private Sub LabLimitCurr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabLimitCurr.Click
 
     End Sub
 
-    Private Sub NumericUpDown6_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown6.ValueChanged
+    Private Sub NumericUpDown6_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumLimitCurr.ValueChanged
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOutput.Click
+    Private Sub ButtonOutput_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOutput.Click
         If IsSendOK = False Then Exit Sub
         ' The label text is the only record of the output state. The toggle follows the label, not
         ' the instrument.
-        If Label12.Text = "OFF" Then
+        If LabelOutput.Text = "OFF" Then
             ' If the command fails, the label stays as it was and does not claim a state the
             ' instrument never took.
             If Not PPH.SendCMD("OUTP ON") Then Exit Sub
-            Label12.Text = "ON"
-            Label12.ForeColor = Color.GreenYellow
+            LabelOutput.Text = "ON"
+            LabelOutput.ForeColor = Color.GreenYellow
             If cobType.Text = "V AND I" Then 'Voltage & Current 
                 Timer1.Enabled = True
                 Timer1.Start()
@@ -111,8 +111,8 @@ Partial Public Class MDIForm
             Exit Sub
         End If
         If Not PPH.SendCMD("OUTP OFF") Then Exit Sub
-        Label12.Text = "OFF"
-        Label12.ForeColor = Color.Red
+        LabelOutput.Text = "OFF"
+        LabelOutput.ForeColor = Color.Red
         If cobType.Text = "V AND I" Then 'Voltage & Current 
             Timer1.Enabled = False
         End If
@@ -126,7 +126,7 @@ Partial Public Class MDIForm
     ''' <summary>
     ''' Disables every control that drives output, measurement or plotting.
     ''' </summary>
-    Public Sub Enable()
+    Public Sub Disable()
         ButtonView.Enabled = False
         ButtonStopprogram.Enabled = False
         ButtonOutput.Enabled = False
@@ -139,7 +139,7 @@ Partial Public Class MDIForm
         ButtonDataload.Enabled = False
     End Sub
 
-    Private Sub NumericUpDown1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumVolt.ValueChanged
+    Private Sub NumVolt_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumVolt.ValueChanged
         ' Keeps the output envelope. At 3.2 A or less the voltage is capped at 15.2 V, and above
         ' 3.2 A it is capped at 9.2 V. Assigning Value re-enters this handler with the clamped
         ' value.
@@ -153,7 +153,7 @@ Partial Public Class MDIForm
         SendVoltage()
     End Sub
 
-    Private Sub NumericUpDown2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumCurr.ValueChanged
+    Private Sub NumCurr_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumCurr.ValueChanged
         ' This is the mirror of the voltage envelope. At 9.2 V or less the current may reach 5.2
         ' A, and above 9.2 V it is capped at 3.2 A.
         If (Convert.ToDouble(NumVolt.Value) <= 9.2 And Convert.ToDouble(NumCurr.Value) > 5.2) Then
@@ -166,15 +166,15 @@ Partial Public Class MDIForm
         SendCurrent()
     End Sub
 
-    Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelSourceVolt.Click
+    Private Sub LabelSourceVolt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelSourceVolt.Click
 
     End Sub
 
-    Private Sub Label3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelSourceVolt.TextChanged
+    Private Sub LabelSourceVolt_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelSourceVolt.TextChanged
 
     End Sub
 
-    Private Sub ComboBox3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobType.SelectedIndexChanged
+    Private Sub cobType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobType.SelectedIndexChanged
         Dim readstr As String = ""
 
         ' Pending window messages are handled before the plot area is cleared.
@@ -318,7 +318,7 @@ Partial Public Class MDIForm
         End If
     End Sub
 
-    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobRang.SelectedIndexChanged
+    Private Sub cobRang_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobRang.SelectedIndexChanged
         If IsSendOK = False Then Exit Sub
         ' Any text other than 5A or 5mA selects auto range.
         If cobRang.Text = "5A" Then
@@ -332,18 +332,18 @@ Partial Public Class MDIForm
 
     End Sub
 
-    Private Sub ComboBox8_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobPulseMode.SelectedIndexChanged
+    Private Sub cobPulseMode_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cobPulseMode.SelectedIndexChanged
         If IsSendOK = False Then Exit Sub
         If cobType.Text = "LINTegration" Then
             SendLintEdge()
-            CheckBox2.Checked = False
+            CheckBoxAuto.Checked = False
         Else
             SendTriMode()
         End If
 
     End Sub
 
-    Private Sub NumericUpDown4_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumPulseintTime.ValueChanged
+    Private Sub NumPulseintTime_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumPulseintTime.ValueChanged
         Dim temp2 As String = ""
         Dim temp3 As Integer
         temp2 = Str(NumPulseintTime.Value)
@@ -373,7 +373,7 @@ Partial Public Class MDIForm
         End If
     End Sub
 
-    Private Sub NumericUpDown3_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumPulseDelay.ValueChanged
+    Private Sub NumPulseDelay_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumPulseDelay.ValueChanged
         If IsSendOK = False Then Exit Sub
         If cobType.Text = "LINTegration" Then
             SendLintTimeO()
@@ -384,7 +384,7 @@ Partial Public Class MDIForm
         End If
     End Sub
 
-    Private Sub NumericUpDown5_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumPulseLevel.ValueChanged
+    Private Sub NumPulseLevel_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumPulseLevel.ValueChanged
         If IsSendOK = False Then Exit Sub
         If cobType.Text = "LINTegration" Then
             SendLintLevel()
@@ -397,11 +397,11 @@ Partial Public Class MDIForm
 
     End Sub
 
-    Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelSourceCurr.Click
+    Private Sub LabelSourceCurr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelSourceCurr.Click
 
     End Sub
 
-    Private Sub Label14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelSourceDVM.Click
+    Private Sub LabelSourceDVM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelSourceDVM.Click
 
     End Sub
 
@@ -418,8 +418,8 @@ Partial Public Class MDIForm
             PPH.SendCMD("SENSe:AVERage 10")
             PPH.SendCMD("sens:nplc 0.01")
             PPH.SendCMD("OUTPut ON")
-            Label12.Text = "ON"
-            Label12.ForeColor = Color.GreenYellow
+            LabelOutput.Text = "ON"
+            LabelOutput.ForeColor = Color.GreenYellow
             Timer1.Enabled = True
             Timer1.Interval = 250
             Timer1.Start()
@@ -439,8 +439,8 @@ Partial Public Class MDIForm
                 PPH.SendCMD("sens:pcur:sync off")
                 PPH.SendCMD("SENS:PCUR:AVER 5000")
                 PPH.SendCMD("OUTPut ON")
-                Label12.Text = "ON"
-                Label12.ForeColor = Color.GreenYellow
+                LabelOutput.Text = "ON"
+                LabelOutput.ForeColor = Color.GreenYellow
                 DrawPcur()
             End If
         ElseIf cobType.Text = "V AND I" Then
@@ -448,8 +448,8 @@ Partial Public Class MDIForm
                 PPH.SendCMD("SENSe:AVERage 10")
                 PPH.SendCMD("sens:nplc 0.01")
                 PPH.SendCMD("OUTPut ON")
-                Label12.Text = "ON"
-                Label12.ForeColor = Color.Green
+                LabelOutput.Text = "ON"
+                LabelOutput.ForeColor = Color.Green
                 Timer1.Enabled = True
                 Timer1.Interval = 250
                 Timer1.Start()
@@ -457,7 +457,7 @@ Partial Public Class MDIForm
         End If
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDataload.Click
+    Private Sub ButtonDataload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDataload.Click
         Dim readstr As String = ""
         NumVC = 72
         Timer2.Enabled = False
@@ -468,8 +468,8 @@ Partial Public Class MDIForm
                     PPH.SendCMD("sens:pcur:sync off")
                     PPH.SendCMD("SENS:PCUR:AVER 5000")
                     PPH.SendCMD("OUTPut ON")
-                    Label12.Text = "ON"
-                    Label12.ForeColor = Color.GreenYellow
+                    LabelOutput.Text = "ON"
+                    LabelOutput.ForeColor = Color.GreenYellow
                     DrawPcur()
                     cobTimediv.Text = "Auto"
                     cobTimediv.Enabled = True
@@ -524,15 +524,15 @@ Partial Public Class MDIForm
 
     Sub ReadPcurData()
         Dim aa As Integer = 0
-        Dim read2 As String = ""
-        Dim SBb As String
-        Dim SBs() As String
+        Dim Reply As String = ""
+        Dim Sample As String
+        Dim Samples() As String
         Try
-            PPH.Send_Query("read:arr?", read2)
-            SBs = read2.Split(","c)
-            For Each SBb In SBs
+            PPH.Send_Query("read:arr?", Reply)
+            Samples = Reply.Split(","c)
+            For Each Sample In Samples
                 ' Val gives 0 for any field it cannot parse instead of throwing.
-                PD(aa) = Val(SBb)
+                PD(aa) = Val(Sample)
                 aa += 1
             Next
         Catch ex As Exception

@@ -41,7 +41,7 @@ Partial Class MDIForm
     Friend WithEvents NumPulseintTime As System.Windows.Forms.NumericUpDown
     Friend WithEvents cobPulseMode As System.Windows.Forms.ComboBox
     Friend WithEvents LabelPulseMode As System.Windows.Forms.Label
-    Friend WithEvents NumericUpDown6 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumLimitCurr As System.Windows.Forms.NumericUpDown
     Friend WithEvents LabLimitCurr As System.Windows.Forms.Label
     Friend WithEvents ButtonSaveAs As System.Windows.Forms.Button
     Friend WithEvents ButtonLoad As System.Windows.Forms.Button

@@ -72,7 +72,7 @@ Partial Class MDIForm
         Me.ButtonDataload = New System.Windows.Forms.Button()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         Me.GroupBoxPulse = New System.Windows.Forms.GroupBox()
-        Me.CheckBox2 = New System.Windows.Forms.CheckBox()
+        Me.CheckBoxAuto = New System.Windows.Forms.CheckBox()
         Me.LabelPulseAver = New System.Windows.Forms.Label()
         Me.NumPulseAver = New System.Windows.Forms.NumericUpDown()
         Me.LabelPulseLevel = New System.Windows.Forms.Label()
@@ -97,7 +97,7 @@ Partial Class MDIForm
         Me.Setup = New System.Windows.Forms.DataGridViewButtonColumn()
         Me.Time = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.V = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.NumericUpDown6 = New System.Windows.Forms.NumericUpDown()
+        Me.NumLimitCurr = New System.Windows.Forms.NumericUpDown()
         Me.ButtonSaveAs = New System.Windows.Forms.Button()
         Me.LabLimitCurr = New System.Windows.Forms.Label()
         Me.ButtonLoad = New System.Windows.Forms.Button()
@@ -115,7 +115,7 @@ Partial Class MDIForm
         Me.LabelSourceDVM = New System.Windows.Forms.Label()
         Me.PictureBox3 = New System.Windows.Forms.PictureBox()
         Me.GroupBoxViewVI = New System.Windows.Forms.GroupBox()
-        Me.Label12 = New System.Windows.Forms.Label()
+        Me.LabelOutput = New System.Windows.Forms.Label()
         Me.LabelSourceCurr = New System.Windows.Forms.Label()
         Me.ButtonOutput = New System.Windows.Forms.Button()
         Me.LabelSourceVolt = New System.Windows.Forms.Label()
@@ -151,7 +151,7 @@ Partial Class MDIForm
         CType(Me.Pic1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupBox5.SuspendLayout()
         CType(Me.ProDataGridView, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.NumericUpDown6, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NumLimitCurr, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.numStep, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupBox3.SuspendLayout()
         Me.GroupBoxViewDVM.SuspendLayout()
@@ -579,7 +579,7 @@ Partial Class MDIForm
         '
         'GroupBoxPulse
         '
-        Me.GroupBoxPulse.Controls.Add(Me.CheckBox2)
+        Me.GroupBoxPulse.Controls.Add(Me.CheckBoxAuto)
         Me.GroupBoxPulse.Controls.Add(Me.LabelPulseAver)
         Me.GroupBoxPulse.Controls.Add(Me.NumPulseAver)
         Me.GroupBoxPulse.Controls.Add(Me.LabelPulseLevel)
@@ -597,15 +597,15 @@ Partial Class MDIForm
         Me.GroupBoxPulse.TabStop = False
         Me.GroupBoxPulse.Text = "Pulse Current Setting"
         '
-        'CheckBox2
+        'CheckBoxAuto
         '
-        Me.CheckBox2.AutoSize = True
-        Me.CheckBox2.Location = New System.Drawing.Point(177, 52)
-        Me.CheckBox2.Name = "CheckBox2"
-        Me.CheckBox2.Size = New System.Drawing.Size(48, 16)
-        Me.CheckBox2.TabIndex = 33
-        Me.CheckBox2.Text = "Auto"
-        Me.CheckBox2.UseVisualStyleBackColor = True
+        Me.CheckBoxAuto.AutoSize = True
+        Me.CheckBoxAuto.Location = New System.Drawing.Point(177, 52)
+        Me.CheckBoxAuto.Name = "CheckBoxAuto"
+        Me.CheckBoxAuto.Size = New System.Drawing.Size(48, 16)
+        Me.CheckBoxAuto.TabIndex = 33
+        Me.CheckBoxAuto.Text = "Auto"
+        Me.CheckBoxAuto.UseVisualStyleBackColor = True
         '
         'LabelPulseAver
         '
@@ -804,7 +804,7 @@ Partial Class MDIForm
         'GroupBox5
         '
         Me.GroupBox5.Controls.Add(Me.ProDataGridView)
-        Me.GroupBox5.Controls.Add(Me.NumericUpDown6)
+        Me.GroupBox5.Controls.Add(Me.NumLimitCurr)
         Me.GroupBox5.Controls.Add(Me.ButtonSaveAs)
         Me.GroupBox5.Controls.Add(Me.LabLimitCurr)
         Me.GroupBox5.Controls.Add(Me.ButtonLoad)
@@ -864,15 +864,15 @@ Partial Class MDIForm
         Me.V.Name = "V"
         Me.V.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         '
-        'NumericUpDown6
+        'NumLimitCurr
         '
-        Me.NumericUpDown6.DecimalPlaces = 4
-        Me.NumericUpDown6.Increment = New Decimal(New Integer() {1, 0, 0, 196608})
-        Me.NumericUpDown6.Location = New System.Drawing.Point(245, 42)
-        Me.NumericUpDown6.Maximum = New Decimal(New Integer() {52, 0, 0, 65536})
-        Me.NumericUpDown6.Name = "NumericUpDown6"
-        Me.NumericUpDown6.Size = New System.Drawing.Size(66, 21)
-        Me.NumericUpDown6.TabIndex = 34
+        Me.NumLimitCurr.DecimalPlaces = 4
+        Me.NumLimitCurr.Increment = New Decimal(New Integer() {1, 0, 0, 196608})
+        Me.NumLimitCurr.Location = New System.Drawing.Point(245, 42)
+        Me.NumLimitCurr.Maximum = New Decimal(New Integer() {52, 0, 0, 65536})
+        Me.NumLimitCurr.Name = "NumLimitCurr"
+        Me.NumLimitCurr.Size = New System.Drawing.Size(66, 21)
+        Me.NumLimitCurr.TabIndex = 34
         '
         'ButtonSaveAs
         '
@@ -1047,7 +1047,7 @@ Partial Class MDIForm
         'GroupBoxViewVI
         '
         Me.GroupBoxViewVI.BackColor = System.Drawing.SystemColors.ControlLight
-        Me.GroupBoxViewVI.Controls.Add(Me.Label12)
+        Me.GroupBoxViewVI.Controls.Add(Me.LabelOutput)
         Me.GroupBoxViewVI.Controls.Add(Me.LabelSourceCurr)
         Me.GroupBoxViewVI.Controls.Add(Me.ButtonOutput)
         Me.GroupBoxViewVI.Controls.Add(Me.LabelSourceVolt)
@@ -1063,17 +1063,17 @@ Partial Class MDIForm
         Me.GroupBoxViewVI.TabStop = False
         Me.GroupBoxViewVI.Text = "V AND I"
         '
-        'Label12
+        'LabelOutput
         '
-        Me.Label12.AutoSize = True
-        Me.Label12.BackColor = System.Drawing.Color.Black
-        Me.Label12.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.Label12.ForeColor = System.Drawing.Color.Red
-        Me.Label12.Location = New System.Drawing.Point(29, 37)
-        Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(49, 24)
-        Me.Label12.TabIndex = 35
-        Me.Label12.Text = "OFF"
+        Me.LabelOutput.AutoSize = True
+        Me.LabelOutput.BackColor = System.Drawing.Color.Black
+        Me.LabelOutput.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.LabelOutput.ForeColor = System.Drawing.Color.Red
+        Me.LabelOutput.Location = New System.Drawing.Point(29, 37)
+        Me.LabelOutput.Name = "LabelOutput"
+        Me.LabelOutput.Size = New System.Drawing.Size(49, 24)
+        Me.LabelOutput.TabIndex = 35
+        Me.LabelOutput.Text = "OFF"
         '
         'LabelSourceCurr
         '
@@ -1241,7 +1241,7 @@ Partial Class MDIForm
         Me.GroupBox5.ResumeLayout (false)
         Me.GroupBox5.PerformLayout
         CType(Me.ProDataGridView,System.ComponentModel.ISupportInitialize).EndInit
-        CType(Me.NumericUpDown6,System.ComponentModel.ISupportInitialize).EndInit
+        CType(Me.NumLimitCurr,System.ComponentModel.ISupportInitialize).EndInit
         CType(Me.numStep,System.ComponentModel.ISupportInitialize).EndInit
         Me.GroupBox3.ResumeLayout (false)
         Me.GroupBox3.PerformLayout

@@ -11,7 +11,7 @@ Partial Public Class MDIForm
 
     Friend WithEvents Button1 As System.Windows.Forms.Button
 
-    Private ch As Boolean
+    Private Loaded As Boolean
     Private Sendrang As String
     Private Sendtype As String
 
@@ -118,7 +118,7 @@ Partial Public Class MDIForm
 
     End Sub
 
-    Private Sub MDImain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MDIForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim i As Integer
         ' All four timers start disabled, so no polling begins until something enables them.
@@ -141,9 +141,9 @@ Partial Public Class MDIForm
         Next i
         GroupBoxPicture.Visible = True
         GroupBoxVandI.Enabled = False
-        Enable()
+        Disable()
         cobProgramVolt.Enabled = False
-        ch = True
+        Loaded = True
     End Sub
     Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
 
@@ -360,11 +360,11 @@ Partial Public Class MDIForm
             PPH.SendQuery("OUTP?", ReadString)
             ' Any reply that does not contain "OFF", even unexpected text, is shown as ON.
             If InStr(ReadString, "OFF") Then
-                Label12.Text = "OFF"
-                Label12.ForeColor = Color.Red
+                LabelOutput.Text = "OFF"
+                LabelOutput.ForeColor = Color.Red
             Else
-                Label12.Text = "ON"
-                Label12.ForeColor = Color.GreenYellow
+                LabelOutput.Text = "ON"
+                LabelOutput.ForeColor = Color.GreenYellow
             End If
 
         Catch ex As Exception

@@ -51,8 +51,8 @@ Public Class ProgramFixture
             MainForm = Application.OpenForms("MDIForm")
             If MainForm IsNot Nothing AndAlso Not MainForm.IsHandleCreated Then MainForm = Nothing
         Loop
-        ' MDImain_Load sets ch last; the window is as the program started it once ch is True.
-        Do Until CBool(MainForm.Invoke(New Func(Of Object)(Function() GetType(PPH1503.MDIForm).GetField("ch", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(MainForm))))
+        ' MDIForm_Load sets Loaded last; the window is as the program started it once Loaded is True.
+        Do Until CBool(MainForm.Invoke(New Func(Of Object)(Function() GetType(PPH1503.MDIForm).GetField("Loaded", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(MainForm))))
             Thread.Sleep(100)
         Loop
     End Sub

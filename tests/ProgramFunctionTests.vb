@@ -11,7 +11,7 @@ Public Class ProgramFunctionTests
     Private Sub Steps(ByVal Limit As Decimal, ByVal ParamArray TimeVolt()() As String)
         Ui(Sub()
                Main.numStep.Value = TimeVolt.Length
-               Main.NumericUpDown6.Value = Limit
+               Main.NumLimitCurr.Value = Limit
                For I As Integer = 0 To TimeVolt.Length - 1
                    Main.ProDataGridView(1, I).Value = TimeVolt(I)(0)
                    Main.ProDataGridView(2, I).Value = TimeVolt(I)(1)
@@ -21,7 +21,7 @@ Public Class ProgramFunctionTests
 
     Private Function Grid() As String
         Dim Rows As String = ""
-        Ui(Sub() Rows = Main.NumericUpDown6.Value & ":" & String.Join(";", Main.ProDataGridView.Rows.Cast(Of DataGridViewRow).Select(Function(R) R.Cells(0).Value & "," & R.Cells(1).Value & "," & R.Cells(2).Value)))
+        Ui(Sub() Rows = Main.NumLimitCurr.Value & ":" & String.Join(";", Main.ProDataGridView.Rows.Cast(Of DataGridViewRow).Select(Function(R) R.Cells(0).Value & "," & R.Cells(1).Value & "," & R.Cells(2).Value)))
         Return Rows
     End Function
 

@@ -19,8 +19,8 @@ Public Class PulseTests
                Main.NumPulseDelay.Value = 0.005D
                Main.NumPulseLevel.Value = 0.2D
                Main.NumPulseAver.Value = 10
-               Main.CheckBox2.Checked = False
-               Main.CheckBox2.Checked = True
+               Main.CheckBoxAuto.Checked = False
+               Main.CheckBoxAuto.Checked = True
                Assert.False(Main.NumPulseintTime.Enabled)
            End Sub)
         Assert.Equal({"PCURrent", "LOW", "0.001233", "0.005", "0.2", "10"},
@@ -83,7 +83,7 @@ Public Class PulseTests
     <InlineData("100us/div", 30, 16.666666, 175, 100, "us")>
     <InlineData("1ms/div", 300, 1.6666666, 25, 1, "ms")>
     <InlineData("Auto", 5000, 0.1, 9, 16.7, "ms")>
-    Public Sub TimeDiv_SetsTheZoomAndRedraws(ByVal Item As String, ByVal Nzoom As Integer, ByVal Zoomin As Single, ByVal Maximum As Integer, ByVal C6 As Single, ByVal Tms As String)
+    Public Sub TimeDiv_SetsTheZoomAndRedraws(ByVal Item As String, ByVal Nzoom As Integer, ByVal Zoomin As Single, ByVal Maximum As Integer, ByVal TimeDiv As Single, ByVal Tms As String)
         Ui(Sub()
                Main.cobType.SelectedItem = "PCURrent"
                Main.cobTimediv.SelectedItem = "200us/div"
@@ -91,26 +91,26 @@ Public Class PulseTests
                Assert.Equal(Nzoom, Field("Nzoom"))
                Assert.Equal(Zoomin, CSng(Field("Zoomin")), 4)
                Assert.Equal(Maximum, Main.HScrollBar1.Maximum)
-               Assert.Equal(C6, CSng(Field("C6")), 4)
+               Assert.Equal(TimeDiv, CSng(Field("TimeDiv")), 4)
                Assert.Equal(Tms, Field("Tms"))
                Assert.Equal("OK", Main.ToolStripStatusLabel.Text)
                ' Page 3 starts 3 pages of samples in, labelled 30 divisions in.
                Main.HScrollBar1.Value = 3
                Raise("HScrollBar1_Scroll", New ScrollEventArgs(ScrollEventType.ThumbPosition, 3))
                Assert.Equal(3 * Nzoom, Field("Hvalue"))
-               Assert.Equal(30 * C6, CSng(Field("Szoom")), 3)
+               Assert.Equal(30 * TimeDiv, CSng(Field("Szoom")), 3)
            End Sub)
     End Sub
 
     <Theory>
     <InlineData("100mA/div", 100, 19, 4, 600)>
     <InlineData("Auto", 1000, 9, 0, 0)>
-    Public Sub CurrDiv_SetsTheScaleAndTheScrollBarOffsets(ByVal Item As String, ByVal V6 As Single, ByVal Maximum As Integer, ByVal Position As Integer, ByVal Bottom As Single)
+    Public Sub CurrDiv_SetsTheScaleAndTheScrollBarOffsets(ByVal Item As String, ByVal CurrDiv As Single, ByVal Maximum As Integer, ByVal Position As Integer, ByVal Bottom As Single)
         Ui(Sub()
                Main.cobType.SelectedItem = "PCURrent"
                Main.cobCurrdiv.SelectedItem = "10mA/div"
                Main.cobCurrdiv.SelectedItem = Item
-               Assert.Equal(V6, Field("V6"))
+               Assert.Equal(CurrDiv, Field("CurrDiv"))
                Assert.Equal(Maximum, Main.VScrollBar1.Maximum)
                ' Four steps below the top of 100mA/div, the view's bottom edge is six divisions up.
                Main.VScrollBar1.Value = Position
@@ -138,7 +138,7 @@ Public Class PulseTests
                Main.ButtonReload.PerformClick()
                ' The mean of 0.5 A bursts over 577 of 4615 us and 0.05 A between.
                Assert.Equal("0.1063 A", Main.LabelSourceDVM.Text)
-               Main.CheckBox2.Checked = True
+               Main.CheckBoxAuto.Checked = True
            End Sub)
         Assert.Equal({"LINTegration", "Falling", "0.9", "5", "0.3"},
                      {"SENS:FUNC", "SENS:LINT:TEDG", "SENS:LINT:TIME", "SENS:LINT:TIMEOUT", "SENS:LINT:TLEVEL"}.Select(AddressOf Setting))

@@ -47,7 +47,7 @@ Public Class SourceTests
                Main.NumCurr.Value = 1
                Main.NumVolt.Value = 5
                Main.ButtonOutput.PerformClick()
-               Assert.Equal("ON", Main.Label12.Text)
+               Assert.Equal("ON", Main.LabelOutput.Text)
            End Sub)
         Assert.Equal("ON", Setting("OUTP"))
         Pause(1200)
@@ -61,7 +61,7 @@ Public Class SourceTests
                Assert.Equal("3.000 V", Main.LabelSourceVolt.Text)
                Assert.Equal("0.3000 A", Main.LabelSourceCurr.Text)
                Main.ButtonOutput.PerformClick()
-               Assert.Equal("OFF", Main.Label12.Text)
+               Assert.Equal("OFF", Main.LabelOutput.Text)
                Assert.False(Main.Timer1.Enabled)
                Assert.Equal("0.000   V", Main.LabelSourceVolt.Text)
                Assert.Equal("0.0000  A", Main.LabelSourceCurr.Text)
@@ -166,7 +166,7 @@ Public Class SourceTests
         App.Device.Answer("OUTP " & Outp)
         Ui(Sub()
                Main.ReadOUTP()
-               Assert.Equal(Shown, Main.Label12.Text)
+               Assert.Equal(Shown, Main.LabelOutput.Text)
            End Sub)
     End Sub
 
