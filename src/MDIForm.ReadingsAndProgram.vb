@@ -244,7 +244,7 @@ Partial Public Class MDIForm
         For x = 0 To St - 1
             ProDataGridView.CurrentCell = ProDataGridView(1, x)
             If (IsNumeric(ProDataGridView.CurrentCell.Value)) Then
-                temp = CType(ProDataGridView.CurrentCell.Value, Single)
+                temp = ProDataGridView.CurrentCell.Value
                 ' Step time must lie between 0.001 and 3600. Because of this minimum, the sum
                 ' computed by the caller is never zero.
                 If ((temp >= 0.001) And (temp <= 3600)) Then
@@ -263,7 +263,7 @@ Partial Public Class MDIForm
         For x = 0 To St - 1
             ProDataGridView.CurrentCell = ProDataGridView(2, x)
             If (IsNumeric(ProDataGridView.CurrentCell.Value)) Then
-                temp1 = CType(ProDataGridView.CurrentCell.Value, Single)
+                temp1 = ProDataGridView.CurrentCell.Value
                 ' The allowed voltage depends on the current limit: below 3.2 A, steps may go up
                 ' to 15.2 V; at 3.2 A or more, only up to 9.2 V.
                 If (NumLimitCurr.Value < 3.2) Then
@@ -294,7 +294,6 @@ Partial Public Class MDIForm
     End Sub
 
     Private Sub ReadFile(ByVal FileName As String)
-        Dim Styles As NumberStyles
         Dim strFileLine As String
         Dim Readsuccess As Boolean
         Dim TempCurrent As Single
@@ -321,9 +320,9 @@ Partial Public Class MDIForm
                             Case "limitcurrent(a):", "limitcurrent(a)"
                                 TempCurrent = Single.Parse(arrData(1), NumberStyles.AllowDecimalPoint)
                             Case "steps:", "steps"
-                                ' Styles is left at its default (no flags), so the count must be
-                                ' plain digits with no sign or spaces.
-                                Tempstp = Long.Parse(arrData(1), Styles)
+                                ' With NumberStyles.None the count must be plain digits with no
+                                ' sign or spaces.
+                                Tempstp = Long.Parse(arrData(1), NumberStyles.None)
                                 If (Tempstp > 0) And (Tempstp <= 20) Then
                                     Readsuccess = True
                                 Else
@@ -356,7 +355,7 @@ Partial Public Class MDIForm
                             Case "limitcurrent(a):", "limitcurrent(a)"
                                 TempCurrent = Single.Parse(arrData(1), NumberStyles.AllowDecimalPoint)
                             Case "steps:", "steps"
-                                Tempstp = Long.Parse(arrData(1), Styles)
+                                Tempstp = Long.Parse(arrData(1), NumberStyles.None)
                                 If (Tempstp > 0) Then
                                     Readsuccess = True
                                 Else
@@ -370,10 +369,8 @@ Partial Public Class MDIForm
                         arrData = Split(strFileLine, ",")
                         ' Val always reads '.' as the decimal point and gives 0 for text that
                         ' isn't a number, so a bad data cell loads as 0 instead of throwing.
-                        Dim t1 As Single = Val(arrData(1))
-                        Dim t2 As Single = Val(arrData(2))
-                        DataAll(0, itmp) = t1
-                        DataAll(1, itmp) = t2
+                        DataAll(0, itmp) = Val(arrData(1))
+                        DataAll(1, itmp) = Val(arrData(2))
 
                     End If
                     itmp = itmp + 1

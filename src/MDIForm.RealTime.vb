@@ -186,9 +186,8 @@ Partial Public Class MDIForm
     ''' </summary>
     Public Sub DrawRealTime(ByVal Pic As System.Drawing.Graphics)
 
-        Dim I As Integer, J As Integer
+        Dim I As Integer
         Dim MyPenBack As New System.Drawing.Pen(System.Drawing.Color.White, 2)
-        Dim Curr As String = ""
         Dim MyBrush As SolidBrush
         MyBrush = New SolidBrush(Color.Yellow)
         Dim MyFont As System.Drawing.Font
@@ -232,14 +231,14 @@ Partial Public Class MDIForm
                 MP.MyGraphic.DrawString(Format(Math.Round(((RightX - LeftX) / 10) * ((I / 50) - 1.0) + LeftX, 1), "0.0"), MyFont, MyBrush, I - 10, 375)
             Next
 
-            MP.MyGraphic.DrawString(Format(Math.Round(CSng(RealMaxY), 1), "0.0"), MyFont, MyBrush, 20, 15)
+            MP.MyGraphic.DrawString(Format(Math.Round(RealMaxY, 1), "0.0"), MyFont, MyBrush, 20, 15)
             For I = 35 To 330 Step 35 '绘制Y坐标数字，每35CHeight像素点绘制一个标点
                 ' Nine inner labels at RealMinY + k * range / 10; the two ends are drawn
                 ' separately at 15 and 365.
                 MP.MyGraphic.DrawString(Format(Math.Round(((RealMaxY - RealMinY) / 10) * ((I / 35)) + RealMinY, 1), "0.0"), MyFont, MyBrush, 20, 365 - I)
             Next
 
-            MP.MyGraphic.DrawString(Format(Math.Round(CSng(RealMinY), 1), "0.0"), MyFont, MyBrush, 20, 365)
+            MP.MyGraphic.DrawString(Format(Math.Round(RealMinY, 1), "0.0"), MyFont, MyBrush, 20, 365)
 
             MyBrush = New SolidBrush(Color.Yellow)
             MyFont = New Font("Arial", 8)
@@ -273,7 +272,6 @@ Partial Public Class MDIForm
                 MyPenBack.Color = System.Drawing.Color.Red
                 MyPenBack.DashStyle = System.Drawing.Drawing2D.DashStyle.Solid
 
-                J = 0
                 For I = 0 To RealCount - 2
                     ' Readings are scaled by 1000 against RealMaxY and RealMinY; only the top is
                     ' clamped. E.g. 0.05 A with 0..100 gives 175.
@@ -305,7 +303,6 @@ Partial Public Class MDIForm
     Public Sub DrawZoomPix(ByVal Pic As System.Drawing.Graphics)
         Dim I As Integer, J As Integer, K As Integer
         Dim MyPenBack As New System.Drawing.Pen(System.Drawing.Color.White, 2)
-        Dim Curr As String = ""
         Dim MyBrush As SolidBrush
         MyBrush = New SolidBrush(Color.Yellow)
         Dim MyFont As System.Drawing.Font
@@ -334,11 +331,11 @@ Partial Public Class MDIForm
                 MP.MyGraphic.DrawString(Format(Math.Round(((RightX - LeftX) / 10) * ((I / 50) - 1.0) + LeftX, 1), "0.0"), MyFont, MyBrush, I - 10, 375)
             Next
 
-            MP.MyGraphic.DrawString(Format(Math.Round(CSng(RealMaxY), 1), "0.0"), MyFont, MyBrush, 20, 15)
+            MP.MyGraphic.DrawString(Format(Math.Round(RealMaxY, 1), "0.0"), MyFont, MyBrush, 20, 15)
             For I = 35 To 330 Step 35 '绘制Y坐标数字，每35CHeight像素点绘制一个标点
                 MP.MyGraphic.DrawString(Format(Math.Round(((RealMaxY - RealMinY) / 10) * ((I / 35)) + RealMinY, 1), "0.0"), MyFont, MyBrush, 20, 365 - I)
             Next
-            MP.MyGraphic.DrawString(Format(Math.Round(CSng(RealMinY), 1), "0.0"), MyFont, MyBrush, 20, 365)
+            MP.MyGraphic.DrawString(Format(Math.Round(RealMinY, 1), "0.0"), MyFont, MyBrush, 20, 365)
 
             MyBrush = New SolidBrush(Color.Yellow)
             MyFont = New Font("Arial", 8)

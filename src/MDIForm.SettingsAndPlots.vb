@@ -419,9 +419,7 @@ Partial Public Class MDIForm
 
     Private Sub ButtonReload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonReload.Click
         Dim Inp1 As String
-        Dim Inp2 As String
         Inp1 = ""
-        Inp2 = ""
         System.Windows.Forms.Application.DoEvents()
         LabelSourceDVM.Text = "0.0000 A"
         Try

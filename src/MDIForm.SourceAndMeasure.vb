@@ -35,20 +35,18 @@ Partial Public Class MDIForm
 
     Private Sub ButtonSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSaveAs.Click
         Dim Sfd As New SaveFileDialog
-        Dim ss As String
         Sfd.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
         Sfd.Filter = "Curve File (*.csv)|*.csv"
         Sfd.RestoreDirectory = False
 
         If (Sfd.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
             Dim FileName As String = Sfd.FileName
-            ss = My.Computer.FileSystem.GetParentPath(FileName)
             ' With numStep at 0 the second dimension is empty.
-            ReDim DataAll(1, Convert.ToInt32(numStep.Value) - 1) '返すArray(行= step, 列=0: Step Time & 1:Step Value)
-            GetData(DataAll, Convert.ToInt32(numStep.Value))
+            ReDim DataAll(1, numStep.Value - 1) '返すArray(行= step, 列=0: Step Time & 1:Step Value)
+            GetData(DataAll, numStep.Value)
             ' GetData sets DataError on bad entries, and then the file is not written.
             If DataError = True Then Exit Sub
-            WriteToFile(FileName, DataAll, NumLimitCurr.Value, Convert.ToInt32(numStep.Value))
+            WriteToFile(FileName, DataAll, NumLimitCurr.Value, numStep.Value)
             MsgBox("The Data is saved to " & FileName & """.")
             Exit Sub
         End If
@@ -143,10 +141,10 @@ Partial Public Class MDIForm
         ' Keeps the output envelope. At 3.2 A or less the voltage is capped at 15.2 V, and above
         ' 3.2 A it is capped at 9.2 V. Assigning Value re-enters this handler with the clamped
         ' value.
-        If (Convert.ToDouble(NumCurr.Value) <= 3.2 And Convert.ToDouble(NumVolt.Value) > 15.2) Then
+        If (NumCurr.Value <= 3.2 And NumVolt.Value > 15.2) Then
             NumVolt.Value = 15.2
         End If
-        If (Convert.ToDouble(NumCurr.Value) > 3.2 And Convert.ToDouble(NumVolt.Value) > 9.2) Then
+        If (NumCurr.Value > 3.2 And NumVolt.Value > 9.2) Then
             NumVolt.Value = 9.2
         End If
         If IsSendOK = False Then Exit Sub
@@ -156,10 +154,10 @@ Partial Public Class MDIForm
     Private Sub NumCurr_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumCurr.ValueChanged
         ' This is the mirror of the voltage envelope. At 9.2 V or less the current may reach 5.2
         ' A, and above 9.2 V it is capped at 3.2 A.
-        If (Convert.ToDouble(NumVolt.Value) <= 9.2 And Convert.ToDouble(NumCurr.Value) > 5.2) Then
+        If (NumVolt.Value <= 9.2 And NumCurr.Value > 5.2) Then
             NumCurr.Value = 5.2
         End If
-        If (Convert.ToDouble(NumVolt.Value) > 9.2 And Convert.ToDouble(NumCurr.Value) > 3.2) Then
+        If (NumVolt.Value > 9.2 And NumCurr.Value > 3.2) Then
             NumCurr.Value = 3.2
         End If
         If IsSendOK = False Then Exit Sub

@@ -265,16 +265,16 @@ Partial Public Class MDIForm
             ' This reverses the scaling in SendIntTime: a reply of "0.0002" becomes 200. An empty
             ' reply leaves the field unchanged. Val only reads the leading number, so trailing
             ' text is dropped.
-            If Len(StrPTim) > 0 Then NumPulseintTime.Value = CDec(Val(StrPTim) * 1000000)
+            If Len(StrPTim) > 0 Then NumPulseintTime.Value = Val(StrPTim) * 1000000
 
             PPH.SendQuery("sens:pcur:sync:delay?", StrDela)
             ' Val returns 0 for an empty or non-numeric reply. A value outside the control's
             ' Minimum or Maximum throws. The catch then skips the remaining queries, and fields
             ' already updated keep their new values.
-            NumPulseDelay.Value = CDec(Val(StrDela))
+            NumPulseDelay.Value = Val(StrDela)
 
             PPH.SendQuery("sens:pcur:sync:tlevel?", StrTLvL)
-            NumPulseLevel.Value = CDec(Val(StrTLvL))
+            NumPulseLevel.Value = Val(StrTLvL)
         Catch ex As Exception
             MsgBox("Connected Error!")
             Exit Sub
@@ -292,11 +292,11 @@ Partial Public Class MDIForm
             ' Long integration reuses the pulse-current controls. The time field is read here
             ' without scaling, the delay field holds the timeout, the level field holds the
             ' trigger level, and the mode box holds the edge.
-            NumPulseintTime.Value = CDec(Val(StrPTim))
+            NumPulseintTime.Value = Val(StrPTim)
             PPH.SendQuery("sens:lint:timeout?", StrDela)
-            NumPulseDelay.Value = CDec(Val(StrDela))
+            NumPulseDelay.Value = Val(StrDela)
             PPH.SendQuery("sens:lint:tlevel?", StrTLvL)
-            NumPulseLevel.Value = CDec(Val(StrTLvL))
+            NumPulseLevel.Value = Val(StrTLvL)
             PPH.SendQuery("sens:lint:tedg?", StrModel)
             cobPulseMode.Text = StrModel.Trim
         Catch ex As Exception

@@ -60,8 +60,6 @@ Public Class PPHCOM
     ''' is still False.
     ''' </summary>
     Public Function Connect() As Boolean
-        Dim strTemp As String = ""
-        Dim buffer As String = ""
         Dim ctrCnt As Int32 = 0
         Dim tRetry As Boolean = False
         Dim idn As String = ""
@@ -172,11 +170,9 @@ Public Class PPHCOM
     End Function
 
     Public Function ReadByBytes(ByRef InByte() As Byte) As Boolean
-        Dim nByte As Integer
         Try
             InByte = mbSession.ReadByteArray()
-            nByte = InByte.Length
-            If nByte > 0 Then
+            If InByte.Length > 0 Then
                 Return True
             Else
                 Return False
@@ -195,10 +191,8 @@ Public Class PPHCOM
     ''' </summary>
     Public Function SendQuery(ByVal Command As String, ByRef inString As String, Optional ByVal Delay_mS As Long = 50, Optional ByVal EOFChar As Char = vbCr, Optional ByVal TimeOut_S As Integer = 1) As Boolean
 
-        Dim tIndex As Integer
         Dim tRata As Boolean = False
         Dim BuffStr As String = ""
-        Dim cnt As Integer = 0
 
         Try
             mbSession.Timeout = TimeOutS
@@ -228,7 +222,6 @@ Public Class PPHCOM
     Public Function Send_Query(ByVal Command As String, ByRef inString As String, Optional ByVal Delay_mS As Long = 50, Optional ByVal EOFChar As Char = vbCr, Optional ByVal TimeOut_S As Integer = 1) As Boolean
         Dim SerialPort As SerialPort
         Disconnect()
-        Dim nByte As Long
         Dim tRata As Boolean
         Dim tStart As Long
         Dim tTimeOut As Boolean = False
@@ -269,7 +262,6 @@ Public Class PPHCOM
                 Loop
                 ' Collects bytes that arrived after the terminator.
                 BuffStr = BuffStr & SerialPort.ReadExisting
-                nByte = BuffStr.Length
                 tRata = True
                 SerialPort.Close()
             Else
@@ -299,7 +291,7 @@ Public Class PPHCOM
             Throw New System.Exception("Serialport Closed")
         End If
 
-        Dim bln As Boolean = SendQuery("*IDN?", tRDstr, 50, vbCr, 1)
+        SendQuery("*IDN?", tRDstr, 50, vbCr, 1)
 
         GetIDN = tRDstr
 

@@ -59,8 +59,6 @@ Public Class PPHGPIB
 
     Public Function Connect() As Boolean
 
-        Dim strTemp As String = ""
-        Dim buffer As String = ""
         Dim ctrCnt As Int32 = 0
         Dim tRetry As Boolean = False
         Dim idn As String = ""
@@ -300,7 +298,7 @@ Public Class PPHGPIB
             Throw New System.Exception("Port Closed")
         End If
 
-        Dim bln As Boolean = SendQuery("*IDN?", tRDstr, 10, vbCr, 1)
+        SendQuery("*IDN?", tRDstr, 10, vbCr, 1)
 
         GetIDN = tRDstr
 

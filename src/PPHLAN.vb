@@ -130,12 +130,12 @@ Public Class PPHLAN
     End Sub
 
     ''' <summary>
-    ''' Sends only when IpisOpen is set, and otherwise returns False. GetBytes replaces the 101-byte
-    ''' buffer, so command length is not limited by it. Non-ASCII characters are sent as '?'.
+    ''' Sends only when IpisOpen is set, and otherwise returns False. Non-ASCII characters are sent
+    ''' as '?'.
     ''' </summary>
     Public Function SendCMD(ByVal CommandString As String, Optional ByVal Suffix As String = vbCrLf) As Boolean
         Dim state As Boolean
-        Dim Send() As Byte = New Byte(0 To 100) {}
+        Dim Send() As Byte
 
         Try
             If IpisOpen Then
@@ -226,7 +226,7 @@ Public Class PPHLAN
             Throw New System.Exception("Serialport Closed")
         End If
 
-        Dim bln As Boolean = SendQuery("*IDN?", tRDstr, 100, vbCr, 1)
+        SendQuery("*IDN?", tRDstr, 100, vbCr, 1)
 
         GetIDN = tRDstr
 
