@@ -25,11 +25,11 @@ Partial Class ConnectForm
         Me.usbRB = New System.Windows.Forms.RadioButton
         Me.gpibRB = New System.Windows.Forms.RadioButton
         Me.lanRB = New System.Windows.Forms.RadioButton
-        Me.ComboBox1 = New System.Windows.Forms.ComboBox
-        Me.Label1 = New System.Windows.Forms.Label
-        Me.Button1 = New System.Windows.Forms.Button
-        Me.Button2 = New System.Windows.Forms.Button
-        Me.TextBox1 = New System.Windows.Forms.TextBox
+        Me.cobAddress = New System.Windows.Forms.ComboBox
+        Me.LabelAddress = New System.Windows.Forms.Label
+        Me.ButtonOK = New System.Windows.Forms.Button
+        Me.ButtonCancel = New System.Windows.Forms.Button
+        Me.TextBoxIP = New System.Windows.Forms.TextBox
         Me.SuspendLayout()
         '
         'usbRB
@@ -65,59 +65,59 @@ Partial Class ConnectForm
         Me.lanRB.Text = "LAN"
         Me.lanRB.UseVisualStyleBackColor = True
         '
-        'ComboBox1
+        'cobAddress
         '
-        Me.ComboBox1.FormattingEnabled = True
-        Me.ComboBox1.Location = New System.Drawing.Point(103, 31)
-        Me.ComboBox1.Name = "ComboBox1"
-        Me.ComboBox1.Size = New System.Drawing.Size(91, 20)
-        Me.ComboBox1.TabIndex = 3
+        Me.cobAddress.FormattingEnabled = True
+        Me.cobAddress.Location = New System.Drawing.Point(103, 31)
+        Me.cobAddress.Name = "cobAddress"
+        Me.cobAddress.Size = New System.Drawing.Size(91, 20)
+        Me.cobAddress.TabIndex = 3
         '
-        'Label1
+        'LabelAddress
         '
-        Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(16, 35)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(41, 12)
-        Me.Label1.TabIndex = 4
-        Me.Label1.Text = "Label1"
+        Me.LabelAddress.AutoSize = True
+        Me.LabelAddress.Location = New System.Drawing.Point(16, 35)
+        Me.LabelAddress.Name = "LabelAddress"
+        Me.LabelAddress.Size = New System.Drawing.Size(41, 12)
+        Me.LabelAddress.TabIndex = 4
+        Me.LabelAddress.Text = "Label1"
         '
-        'Button1
+        'ButtonOK
         '
-        Me.Button1.Location = New System.Drawing.Point(217, 59)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(52, 21)
-        Me.Button1.TabIndex = 5
-        Me.Button1.Text = "OK"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.ButtonOK.Location = New System.Drawing.Point(217, 59)
+        Me.ButtonOK.Name = "ButtonOK"
+        Me.ButtonOK.Size = New System.Drawing.Size(52, 21)
+        Me.ButtonOK.TabIndex = 5
+        Me.ButtonOK.Text = "OK"
+        Me.ButtonOK.UseVisualStyleBackColor = True
         '
-        'Button2
+        'ButtonCancel
         '
-        Me.Button2.Location = New System.Drawing.Point(145, 59)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(52, 21)
-        Me.Button2.TabIndex = 6
-        Me.Button2.Text = "Cancle"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.ButtonCancel.Location = New System.Drawing.Point(145, 59)
+        Me.ButtonCancel.Name = "ButtonCancel"
+        Me.ButtonCancel.Size = New System.Drawing.Size(52, 21)
+        Me.ButtonCancel.TabIndex = 6
+        Me.ButtonCancel.Text = "Cancle"
+        Me.ButtonCancel.UseVisualStyleBackColor = True
         '
-        'TextBox1
+        'TextBoxIP
         '
-        Me.TextBox1.Location = New System.Drawing.Point(103, 32)
-        Me.TextBox1.Name = "TextBox1"
-        Me.TextBox1.Size = New System.Drawing.Size(136, 21)
-        Me.TextBox1.TabIndex = 7
-        Me.TextBox1.Text = "172.16.131.170"
+        Me.TextBoxIP.Location = New System.Drawing.Point(103, 32)
+        Me.TextBoxIP.Name = "TextBoxIP"
+        Me.TextBoxIP.Size = New System.Drawing.Size(136, 21)
+        Me.TextBoxIP.TabIndex = 7
+        Me.TextBoxIP.Text = "172.16.131.170"
         '
         'ConnectForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(285, 93)
-        Me.Controls.Add(Me.TextBox1)
-        Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.Button1)
-        Me.Controls.Add(Me.Label1)
-        Me.Controls.Add(Me.ComboBox1)
+        Me.Controls.Add(Me.TextBoxIP)
+        Me.Controls.Add(Me.ButtonCancel)
+        Me.Controls.Add(Me.ButtonOK)
+        Me.Controls.Add(Me.LabelAddress)
+        Me.Controls.Add(Me.cobAddress)
         Me.Controls.Add(Me.lanRB)
         Me.Controls.Add(Me.gpibRB)
         Me.Controls.Add(Me.usbRB)
@@ -134,9 +134,9 @@ Partial Class ConnectForm
     Friend WithEvents usbRB As System.Windows.Forms.RadioButton
     Friend WithEvents gpibRB As System.Windows.Forms.RadioButton
     Friend WithEvents lanRB As System.Windows.Forms.RadioButton
-    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
-    Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
-    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents cobAddress As System.Windows.Forms.ComboBox
+    Friend WithEvents LabelAddress As System.Windows.Forms.Label
+    Friend WithEvents ButtonOK As System.Windows.Forms.Button
+    Friend WithEvents ButtonCancel As System.Windows.Forms.Button
+    Friend WithEvents TextBoxIP As System.Windows.Forms.TextBox
 End Class

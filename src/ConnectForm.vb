@@ -7,57 +7,57 @@ Public Class ConnectForm
     End Sub
 
     Private Sub usbRB_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles usbRB.CheckedChanged
-        Me.Label1.Text = "USB Portname:"
-        Me.ComboBox1.Visible = True
-        Me.TextBox1.Visible = False
-        Me.ComboBox1.Text = "COM1"
+        Me.LabelAddress.Text = "USB Portname:"
+        Me.cobAddress.Visible = True
+        Me.TextBoxIP.Visible = False
+        Me.cobAddress.Text = "COM1"
         RefreshCOM()
     End Sub
     Sub RefreshCOM()
         Dim str As String
         Dim str_array() As String
         str_array = System.IO.Ports.SerialPort.GetPortNames()
-        ComboBox1.Items.Clear()
+        cobAddress.Items.Clear()
         For Each str In str_array
-            ComboBox1.Items.Add(str)
+            cobAddress.Items.Add(str)
         Next
             ' A blank entry and a "Refresh" entry follow the port names; choosing "Refresh"
             ' rescans the ports.
-            Me.ComboBox1.Text = "COM1"
-            ComboBox1.Items.Add("")
-            ComboBox1.Items.Add("Refresh")
+            Me.cobAddress.Text = "COM1"
+            cobAddress.Items.Add("")
+            cobAddress.Items.Add("Refresh")
     End Sub
-    Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
+    Private Sub TextBoxIP_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxIP.TextChanged
 
     End Sub
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
-        If Me.ComboBox1.Text = "Refresh" Then
+    Private Sub cobAddress_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cobAddress.SelectedIndexChanged
+        If Me.cobAddress.Text = "Refresh" Then
             RefreshCOM()
         End If
     End Sub
     Private Sub gpibRB_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gpibRB.CheckedChanged
         ' The list is cleared first so COM port entries do not remain among the GPIB addresses 1
         ' to 30.
-        Me.ComboBox1.Items.Clear()
-        Me.Label1.Text = "GPIB Address :"
-        Me.ComboBox1.Visible = True
-        Me.TextBox1.Visible = False
+        Me.cobAddress.Items.Clear()
+        Me.LabelAddress.Text = "GPIB Address :"
+        Me.cobAddress.Visible = True
+        Me.TextBoxIP.Visible = False
         For i As Integer = 1 To 30
-            Me.ComboBox1.Items.Add(i)
+            Me.cobAddress.Items.Add(i)
         Next
-        ComboBox1.Text = "16"
+        cobAddress.Text = "16"
     End Sub
     Private Sub lanRB_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lanRB.CheckedChanged
-        Me.Label1.Text = "LAN Address :"
-        Me.ComboBox1.Visible = False
-        Me.TextBox1.Visible = True
+        Me.LabelAddress.Text = "LAN Address :"
+        Me.cobAddress.Visible = False
+        Me.TextBoxIP.Visible = True
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub ButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
         Me.Close()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
         Try
             ' The three timers are stopped before PPH is replaced and are not re-enabled here,
             ' whether the connection succeeds or fails.
@@ -75,13 +75,13 @@ Public Class ConnectForm
             End If
             If Me.usbRB.Checked Then
                 PPH = New PPHCOM
-                PPH.PortName = ComboBox1.Text
+                PPH.PortName = cobAddress.Text
             ElseIf Me.gpibRB.Checked Then
-                PPHGPIBDescript = Me.ComboBox1.Text
+                PPHGPIBDescript = Me.cobAddress.Text
                 PPH = New PPHGPIB
                 PPH.PortName = PPHGPIBDescript
             ElseIf Me.lanRB.Checked Then
-                PPHLANIPAddress = Me.TextBox1.Text
+                PPHLANIPAddress = Me.TextBoxIP.Text
                 PPH = New PPHLAN
                 PPH.PortName = PPHLANIPAddress
             End If

@@ -157,11 +157,11 @@ Public MustInherit Class ProgramTest
                Dim C As PPH1503.ConnectForm = PPH1503.My.MyProject.Forms.ConnectForm
                For Each Address As String In Addresses
                    Select Case Kind
-                       Case "LAN" : C.lanRB.Checked = True : C.TextBox1.Text = Address
-                       Case "USB" : C.usbRB.Checked = True : C.ComboBox1.Text = Address
-                       Case "GPIB" : C.gpibRB.Checked = True : C.ComboBox1.Text = Address
+                       Case "LAN" : C.lanRB.Checked = True : C.TextBoxIP.Text = Address
+                       Case "USB" : C.usbRB.Checked = True : C.cobAddress.Text = Address
+                       Case "GPIB" : C.gpibRB.Checked = True : C.cobAddress.Text = Address
                    End Select
-                   C.Button1.PerformClick()
+                   C.ButtonOK.PerformClick()
                Next
            End Sub)
     End Sub
