@@ -64,7 +64,7 @@ Public Class ConnectForm
             MDIForm.Timer1.Enabled = False
             MDIForm.Timer2.Enabled = False
             MDIForm.Timer3.Enabled = False
-            TimeOutS = 3000
+            TimeOutMs = 3000
             ' The link in use is closed before PPH is replaced, so its port or socket is let go;
             ' as on closing the window, a link that fails to close does not stop the new one.
             If PPH IsNot Nothing Then

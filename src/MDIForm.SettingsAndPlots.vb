@@ -423,7 +423,7 @@ Partial Public Class MDIForm
         System.Windows.Forms.Application.DoEvents()
         LabelSourceDVM.Text = "0.0000 A"
         Try
-            TimeOutS = NumPulseDelay.Value * 1000
+            TimeOutMs = NumPulseDelay.Value * 1000
 
             PPH.SendQuery("meas:lint?", Inp1)
             LabelSourceDVM.Text = Format(Math.Round(Val(Inp1), 4), "0.0000") & " A"

@@ -375,8 +375,8 @@ Partial Public Class MDIForm
         If IsSendOK = False Then Exit Sub
         If cobType.Text = "LINTegration" Then
             SendLintTimeO()
-            ' TimeOutS is kept in milliseconds, so 1.5 s becomes 1500.
-            TimeOutS = NumPulseDelay.Value * 1000
+            ' TimeOutMs is in milliseconds, so 1.5 s becomes 1500.
+            TimeOutMs = NumPulseDelay.Value * 1000
         Else
             SendTriDelay()
         End If

@@ -20,7 +20,7 @@ Module Module1
     ''' 5000 values, indices 0 to 4999.
     ''' </summary>
     Public PD(4999) As Single
-    Public TimeOutS As Integer = 3000
+    Public TimeOutMs As Integer = 3000
     Public Declare Function timeGetTime Lib "winmm.dll" () As Integer
 
 

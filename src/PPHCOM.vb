@@ -70,7 +70,7 @@ Public Class PPHCOM
                 Try
 
                     mbSession = CType(ResourceManager.GetLocalManager().Open(strPortName), MessageBasedSession)
-                    mbSession.Timeout = TimeOutS
+                    mbSession.Timeout = TimeOutMs
                     bnisOpen = True
                 Catch ex As InvalidCastException
                     MsgBox(ex.ToString)
@@ -195,7 +195,7 @@ Public Class PPHCOM
         Dim BuffStr As String = ""
 
         Try
-            mbSession.Timeout = TimeOutS
+            mbSession.Timeout = TimeOutMs
             mbSession.Write(Command & DefaultSuffix)
             BuffStr = mbSession.ReadString()
             If Len(BuffStr) > 0 Then

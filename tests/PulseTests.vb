@@ -134,7 +134,7 @@ Public Class PulseTests
                Main.NumPulseintTime.Value = 0.9D
                Main.NumPulseDelay.Value = 5
                Main.NumPulseLevel.Value = 0.3D
-               Assert.Equal(5000, PPH1503.Module1.TimeOutS)
+               Assert.Equal(5000, PPH1503.Module1.TimeOutMs)
                Main.ButtonReload.PerformClick()
                ' The mean of 0.5 A bursts over 577 of 4615 us and 0.05 A between.
                Assert.Equal("0.1063 A", Main.LabelSourceDVM.Text)
