@@ -371,8 +371,9 @@ Partial Public Class MDIForm
                 ' 10, RightX 20 and 30 ms give J = 333 and K = 665.
                 J = (LeftX - 0) * 1000 / RealCycleTime
                 K = ((RightX * 1000) / RealCycleTime) - 2
-                ' Reads RealCurr(I + 1), so LeftX must not be negative and K + 1 must stay within
-                ' 60000.
+                If K > RealCount - 2 Then K = RealCount - 2
+                ' Reads RealCurr(I + 1), so LeftX must not be negative; K + 1 goes no further than
+                ' the last sample recorded, RealCount - 1.
                 For I = J To K
                     ' Offset from the window start, scaled so the window spans 5000 units; with
                     ' the values above, sample 500 lands at 2500, mid-plot.

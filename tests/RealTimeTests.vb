@@ -25,37 +25,46 @@ Public Class RealTimeTests
            End Sub)
     End Sub
 
+    ''' <summary>Fails on a red pixel of the plot from column FromX and row FromY to its bottom right corner.</summary>
+    Private Shared Sub NoRedIn(ByVal Plot As System.Drawing.Bitmap, ByVal FromX As Integer, ByVal FromY As Integer)
+        For X As Integer = FromX To 555
+            For Y As Integer = FromY To 372
+                Assert.False(Plot.GetPixel(X, Y).R > 150 And Plot.GetPixel(X, Y).G < 100, "red at " & X & "," & Y)
+            Next
+        Next
+    End Sub
+
     <Fact>
     Public Sub RealTime_RunRecordsTheTestTimeAndDataListsAndSavesIt()
         Dim Path As String = IO.Path.Combine(IO.Path.GetTempPath, "pph-real.csv")
         File.Delete(Path)
-        Settings(2, 50, 600, 0)
+        ' 2 s at 30 ms: 66 samples of the 66.7 that the plot spans.
+        Settings(2, 30, 600, 0)
         Ui(Sub()
                Assert.True(Main.Panel3.Visible)
                Main.ButRun.PerformClick()
            End Sub)
         Assert.Equal("Read End!", Assert.Single(Messages))
-        Assert.InRange(RealCount, 40, 40)
-        Assert.All(RealCurr.Take(40), Sub(I) Assert.Equal(0.5F, I))
+        Assert.InRange(RealCount, 66, 66)
+        Assert.All(RealCurr.Take(66), Sub(I) Assert.Equal(0.5F, I))
         Assert.True(ZoomOK)
-        ' MAX and MIN are those of the samples recorded, and the trace stops at the last of them
-        ' (at 537 of the 50 to 550 pixels) instead of falling to 0 after it.
+        ' MAX and MIN are those of the samples recorded, and the trace, live and zoomed, stops at
+        ' the last of them (at 537 of the 50 to 550 pixels) instead of falling to 0 after it.
         Dim Trace As New System.Drawing.Bitmap(600, 420)
+        Dim Zoom As New System.Drawing.Bitmap(600, 420)
         Ui(Sub()
                Main.DrawRealTime(System.Drawing.Graphics.FromImage(Trace))
-               Assert.Equal(RealCurr.Take(40).Max, CSng(Field("Maxvalue")))
-               Assert.Equal(RealCurr.Take(40).Min, CSng(Field("Minvalue")))
+               Assert.Equal(RealCurr.Take(66).Max, CSng(Field("Maxvalue")))
+               Assert.Equal(RealCurr.Take(66).Min, CSng(Field("Minvalue")))
+               Main.DrawZoomPix(System.Drawing.Graphics.FromImage(Zoom))
            End Sub)
-        For X As Integer = 540 To 555
-            For Y As Integer = 100 To 365
-                Assert.False(Trace.GetPixel(X, Y).R > 150 And Trace.GetPixel(X, Y).G < 100, "red at " & X & "," & Y)
-            Next
-        Next
+        NoRedIn(Trace, 540, 100)
+        NoRedIn(Zoom, 540, 100)
         Ui(Sub() Main.ButData.PerformClick(),
            Sub(Dialog)
                If TypeOf Dialog Is PPH1503.DataForm Then
                    Dim D As PPH1503.DataForm = CType(Dialog, PPH1503.DataForm)
-                   Assert.Equal(40, D.ListView1.Items.Count)
+                   Assert.Equal(66, D.ListView1.Items.Count)
                    D.ButtonSave.PerformClick()
                    D.Close()
                Else
@@ -63,8 +72,8 @@ Public Class RealTimeTests
                End If
            End Sub)
         Assert.Equal({"The Data is saved to " & Path & "."}, Messages)
-        Assert.Equal({"No,Time(s),Current(A)", "1,0,0.5", "2,0.05,0.5"}, File.ReadLines(Path).Take(3))
-        Assert.Equal(41, File.ReadLines(Path).Count)
+        Assert.Equal({"No,Time(s),Current(A)", "1,0,0.5", "2,0.03,0.5"}, File.ReadLines(Path).Take(3))
+        Assert.Equal(67, File.ReadLines(Path).Count)
     End Sub
 
     <Fact>
@@ -82,6 +91,11 @@ Public Class RealTimeTests
            End Sub)
         Assert.Empty(Messages)
         Assert.InRange(RealCount, 2, 100)
+        ' The zoom view of the stopped run ends at its last sample, 0.15 pixel a sample of the
+        ' 3333 planned.
+        Dim Zoom As New System.Drawing.Bitmap(600, 420)
+        Ui(Sub() Main.DrawZoomPix(System.Drawing.Graphics.FromImage(Zoom)))
+        NoRedIn(Zoom, CInt(52 + RealCount * 0.15), 0)
         Ui(Sub()
                Main.PulseCurrentToolStripMenuItem.PerformClick()
                Assert.False(Main.Panel3.Visible)
@@ -119,6 +133,7 @@ Public Class RealTimeTests
     <Fact>
     Public Sub Setting_CancelChangesNothing()
         RealTestTime = 10
+        RealCycleTime = 50
         Settings(20, 100, 50, 10, Cancel:=True)
         Assert.Equal(10.0F, RealTestTime)
         Assert.Equal(50.0F, RealCycleTime)
